@@ -1,0 +1,4 @@
+Partial Class frmIndexScanner
+    Inherits System.Windows.Forms.Form
+
+End Class
