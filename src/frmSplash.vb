@@ -495,7 +495,7 @@ Public Class frmSplash
             End If
 
 ySkip:
-            lx = DateDiff(DateInterval.Day, Now, "1/1/2049")
+            lx = DateDiff(DateInterval.Day, Now, #1/1/2049#)
 
             side = " Record TodaysCount "
             If gLevel = "Silver" Or gLevel = "Gold" Then

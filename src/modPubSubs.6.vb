@@ -241,6 +241,20 @@ Partial Module modPubSubs
 
     End Function
 
+    Function GetWebPageText(ByVal url As String) As String
+        ' Returns the body of the page at url.  Errors are passed on to the calling sub,
+        ' so a failed request never looks like an empty page.
+
+        Dim wc As New WebClient
+
+        ServicePointManager.SecurityProtocol = ServicePointManager.SecurityProtocol Or SecurityProtocolType.Tls12
+        wc.Proxy = Nothing
+        wc.Encoding = System.Text.Encoding.UTF8
+        GetWebPageText = wc.DownloadString(url)
+        wc.Dispose()
+
+    End Function
+
     Function GetSimpleMovingAvg(ByVal z As Integer, ByVal Days As Integer, ByVal CorA As String) As Single
 
         '   Returns array of simple moving averages working BACKWARD from z right to left for number of Days.
@@ -307,6 +321,48 @@ Partial Module modPubSubs
         Return GetSimpleMovingAvg
 
     End Function
+
+
+    Sub GetMovingAverageArray(ByVal NumBars As Integer, ByVal Period As Integer, ByVal SorE As String, ByVal CorA As String)
+
+        '   Fills gMovingAverageArray(1 to NumBars) with the moving average at each bar.   1 = recent
+        '   The average at bar i uses bars i through i + Period - 1.
+        '   SorE    simple, exp
+        '   CorA    close, high, low, open, average, hlc/3   (as GetSimpleMovingAvg)
+
+        Dim i As Integer
+        Dim ExpFact As Single
+        Dim SubName As String = "GetMovingAverageArray"
+        Dim CurrentStep As String = "dims"
+
+        Try
+
+            CurrentStep = " Initialize Values. "
+            CorA = LCase(CorA)
+            gMovingAverageArrayCount = 0
+
+            If LCase(SorE) = "exp" Then
+                CurrentStep = " Calculate Exponential Moving Average. "
+                ' Seeded with the simple average at the oldest bar, then stepped toward bar 1.
+                ExpFact = 2 / (1 + Period)
+                gMovingAverageArray(NumBars) = GetSimpleMovingAvg(NumBars, Period, CorA)
+                For i = NumBars - 1 To 1 Step -1
+                    gMovingAverageArray(i) = (GetSimpleMovingAvg(i, 1, CorA) - gMovingAverageArray(i + 1)) * ExpFact + gMovingAverageArray(i + 1)
+                Next i
+            Else
+                CurrentStep = " Calculate Simple Moving Average. "
+                For i = 1 To NumBars
+                    gMovingAverageArray(i) = GetSimpleMovingAvg(i, Period, CorA)
+                Next i
+            End If
+            gMovingAverageArrayCount = NumBars
+
+        Catch ex As Exception
+            gE = "Error in sub " & SubName & vbCrLf & "Section = " & CurrentStep & vbCrLf & "Error = " & ex.ToString()
+            If gD = 1 Then MsgBox(gE)
+        End Try
+
+    End Sub
 
 
     Sub MakeRTSymbolFile()
@@ -550,6 +606,110 @@ Partial Module modPubSubs
             gE = "Error in sub " & SubName & vbCrLf & "Section = " & CurrentStep & vbCrLf & "Error = " & ex.ToString()
             If gD = 1 Then MsgBox(gE)
 
+        End Try
+
+    End Sub
+
+
+    Sub ET()
+        ' Expiry test for the paid levels.  A Silver or Gold level is kept only while WinServL.dat,
+        ' written at the last successful login, says its 14 days have not passed.
+        ' Line 2 holds the days from the login day + 14 to 1/1/2049, line 3 the level letter.
+
+        Dim lfile As String = ""
+        Dim lstring As String = ""
+        Dim lDays As String = ""
+        Dim lLevel As String = ""
+        Dim lKeep As Boolean = False
+        Dim SubName As String = "ET"
+        Dim CurrentStep As String = "dims"
+
+        If gLevel <> "Silver" And gLevel <> "Gold" Then Exit Sub
+
+        Try
+
+            CurrentStep = " Read WinServL.dat "
+            lfile = gLocalTestFolder & "\WinServL.dat"
+            lstring = Dir(lfile, FileAttribute.Normal)
+            If lstring <> "" Then
+                FileClose(1)
+                FileOpen(1, lfile, OpenMode.Input)
+                lstring = LineInput(1)
+                lDays = Trim(LineInput(1))
+                lLevel = Trim(LineInput(1))
+                FileClose(1)
+            End If
+
+            CurrentStep = " Have the 14 days passed? "
+            If lDays <> "" And lLevel = Microsoft.VisualBasic.Left(gLevel, 1) Then
+                If DateDiff(DateInterval.Day, Now, #1/1/2049#) > Val(lDays) Then lKeep = True
+            End If
+
+        Catch ex As Exception
+            FileClose(1)
+            gE = "Error in sub " & SubName & vbCrLf & "Section = " & CurrentStep & vbCrLf & "Error = " & ex.ToString()
+            If gD = 1 Then MsgBox(gE)
+        End Try
+
+        If Not lKeep Then
+            gLevel = "Bronze"
+            gl = 1
+        End If
+
+    End Sub
+
+    Sub CreateHTMLOutput()
+        ' Writes the web view page of the charts found, newest first, and shows it in
+        ' frmWebPageOutput.  Called by TLPlot after the chart image is saved.
+
+        Dim i As Integer
+        Dim k As Integer
+        Dim lchan As Integer = 0
+        Dim lfile As String = ""
+        Dim lname As String = ""
+        Dim SubName As String = "CreateHTMLOutput"
+        Dim CurrentStep As String = "dims"
+
+        Try
+
+            CurrentStep = " Put the newest image name first. "
+            k = UBound(gLastImageArray)
+            For i = 1 To UBound(gLastImageArray)
+                If gLastImageArray(i) = gImageFileName Then k = i : Exit For
+            Next i
+            For i = k To 2 Step -1
+                gLastImageArray(i) = gLastImageArray(i - 1)
+            Next i
+            gLastImageArray(1) = gImageFileName
+
+            CurrentStep = " Write the HTML file. "
+            lfile = gAPF & "\output\Web-View.html"
+            FileClose(1)
+            FileOpen(1, lfile, OpenMode.Output)
+            PrintLine(1, "<html><head><title>Ramp9-Lite Charts</title></head>")
+            PrintLine(1, "<body bgcolor='teal'>")
+            For i = 1 To UBound(gLastImageArray)
+                lname = gLastImageArray(i)
+                If lname = "" Then Exit For
+                PrintLine(1, "<p><img src='../Chart-Images/" & Uri.EscapeDataString(lname) & "'><br/>")
+                PrintLine(1, "<font color='white'>" & System.Net.WebUtility.HtmlEncode(Replace(lname, ".jpeg", "")) & "</font></p>")
+            Next i
+            PrintLine(1, "</body></html>")
+            FileClose(1)
+
+            CurrentStep = " Show the page. "
+            frmWebPageOutput.Show()
+            frmWebPageOutput.WebBrowser1.Navigate(New Uri(lfile))
+            Do Until frmWebPageOutput.WebBrowser1.ReadyState = WebBrowserReadyState.Complete
+                If lchan >= 20 Then Exit Do
+                WaitMils(250)
+                lchan = lchan + 1
+            Loop
+
+        Catch ex As Exception
+            FileClose(1)
+            gE = "Error in sub " & SubName & vbCrLf & "Section = " & CurrentStep & vbCrLf & "Error = " & ex.ToString()
+            If gD = 1 Then MsgBox(gE)
         End Try
 
     End Sub

@@ -1,6 +1,11 @@
 Option Explicit On
 Partial Module modPubSubs
 
+    Public Enum YesNo
+        No = 0
+        Yes = 1
+    End Enum
+
     ''' <summary>
     ''' Returns the date as a yyyymmdd number, read according to gDateFormat. If conversion fails,
     ''' the error is recorded in gE and the value reached so far is returned, which is 0 when the

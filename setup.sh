@@ -1,0 +1,13 @@
+#!/usr/bin/env bash
+# Installs what the program needs here (Debian packages) and builds it. Used by test.sh and start.sh.
+set -e
+cd "$(dirname "$0")"
+need=""
+for p in mono-complete xvfb xauth xdg-utils; do
+  dpkg -s "$p" >/dev/null 2>&1 || need="$need $p"
+done
+if [ -n "$need" ]; then
+  apt-get update -q
+  DEBIAN_FRONTEND=noninteractive apt-get install -y -q $need
+fi
+dotnet build -nologo -v q "${1:-src/Ramp9Lite.vbproj}"

@@ -1,0 +1,11 @@
+Public Class frmBollingerBands
+
+    ' Named only by LoadScannerForm and CloseAllScanners; this scan is not offered in frmScanList.
+    Private Sub cmdStartup_Click(sender As Object, e As EventArgs) Handles cmdStartup.Click
+        Me.Left = RampForm1.Left + RampForm1.Width
+        Me.Top = RampForm1.Top
+        gScannerFormName = "frmBollingerBands"
+        gScannerName = "BollingerBands"
+    End Sub
+
+End Class

@@ -1,0 +1,61 @@
+Public Class TextDataTests
+
+    ' 40 daily bars from 2024-01-01, the close rising 1 a day from 100 and wobbling so no run is flat.
+    Private Function Rows() As List(Of String)
+        Dim r As New List(Of String)
+        For i As Integer = 0 To 39
+            Dim d As String = Format(New Date(2024, 1, 1).AddDays(i), "yyyyMMdd")
+            Dim cl As Single = 100 + i + (i Mod 3) * 0.5!
+            r.Add(d & "," & cl - 1 & "," & cl + 2 & "," & cl - 2 & "," & cl & "," & (1000 + i))
+        Next
+        Return r
+    End Function
+
+    Private Sub LoadFile(ByVal symbol As String, ByVal lines As List(Of String), ByVal ext As String)
+        Dim folder As String = NewAppFolder()
+        File.WriteAllLines(Path.Combine(folder, symbol & ext), lines)
+        gAPF = folder
+        gDataFolder = folder & "\none"
+        gTextDataFolder = folder
+        gDataSource = "Files"
+        gSymbol = symbol
+        LoadHistDataArrays()
+    End Sub
+
+    <Fact>
+    Public Sub DescendingTextFileLoadsNewestBarFirst()
+        OnUI(Sub()
+                 Dim r As List(Of String) = Rows()
+                 r.Reverse()
+                 gTextFileFirstLine = 1
+                 gTextFilesAscending = "descending"
+                 LoadFile("DESC", r, ".txt")
+                 Assert.Equal("DESC", gSymbol)
+                 Assert.Equal(40, gBarsRequested)
+                 Assert.Equal(20240209L, Dates(1))
+                 Assert.Equal(139.0!, C(1))
+                 Assert.Equal(1039L, Vol(1))
+                 Assert.Equal(20240101L, Dates(40))
+                 Assert.Equal(99.0!, O(40))
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AscendingFileWithAHeaderLineIsTurnedNewestFirst()
+        OnUI(Sub()
+                 Dim r As List(Of String) = Rows()
+                 r.Insert(0, "Date,Open,High,Low,Close,Volume")
+                 gTextFileFirstLine = 2
+                 gTextFilesAscending = "ascending"
+                 LoadFile("ASC", r, ".csv")
+                 gTextFileFirstLine = 1
+                 gTextFilesAscending = "descending"
+                 Assert.Equal(40, gBarsRequested)
+                 Assert.Equal(20240209L, Dates(1))
+                 Assert.Equal(141.0!, H(1))
+                 Assert.Equal(20240101L, Dates(40))
+                 Assert.Equal(98.0!, l(40))
+             End Sub)
+    End Sub
+
+End Class
