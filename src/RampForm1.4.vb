@@ -443,7 +443,7 @@ Partial Public Class RampForm1
             cmbDaysPerBar.SelectedIndex = gDaysPerBar
 
             msect = " Does the Default Symbol List Exist? "
-            mstr = gAPF & "\symbol-lists\" & gSymbolListName & ".txt"
+            mstr = gAPF & "\Symbol-Lists\" & gSymbolListName & ".txt"
             mhstr = Dir(mstr)
             If LCase(mhstr) <> LCase(gSymbolListName) & ".txt" Then
                 gSymbolListName = "SP-500"
@@ -478,7 +478,7 @@ Partial Public Class RampForm1
             End If
 
             msect = " Copy SP-500.txt to \Symbol-Lists\ folder if the download failed. "
-            mstr = gAPF & "\symbol-lists\SP-500.txt"
+            mstr = gAPF & "\Symbol-Lists\SP-500.txt"
             mhstr = Dir(mstr)
             If mhstr = "" Then
                 mhstr1 = gAPF & "\SP-500.txt"
@@ -490,7 +490,7 @@ Partial Public Class RampForm1
 
             '   Read in gSymbolListName.text if the file exists. 
             msect = " Load Default Symbol List. "
-            mstr = gAPF & "\symbol-lists\" & gSymbolListName & ".txt"
+            mstr = gAPF & "\Symbol-Lists\" & gSymbolListName & ".txt"
             mhstr = Dir(mstr)
             If LCase(mhstr) = LCase(gSymbolListName) & ".txt" Then
                 FileClose(1)

@@ -58,7 +58,7 @@ Public Class frmSplash
                 Application.DoEvents()
             Loop
 
-            kCode = WebBrowser1.Document.DomDocument.body.innerhtml
+            kCode = WebBrowser1.Document.Body.InnerHtml
 
             n = InStr(1, kCode, "KCode9L", CompareMethod.Binary)
 

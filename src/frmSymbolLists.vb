@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Net
 ''' <summary>
-''' Form for picking, editing and maintaining the symbol list files in gAPF\symbol-lists.
+''' Form for picking, editing and maintaining the symbol list files in gAPF\Symbol-Lists.
 ''' ListTempSorter sits outside the 619-pixel-wide client area and serves as the sort and
 ''' de-duplication buffer.
 ''' </summary>
@@ -42,7 +42,7 @@ Public Class frmSymbolLists
             ' later. PerformClick runs the download handler right here, and that handler fills
             ' List1 itself; the Clear below keeps entries from appearing twice.
             DaySinceUpdate = DateDiff(DateInterval.Day, gDayZero, Now)
-            SymbolListsArrayString = gAPF & "\symbol-lists\*.txt"
+            SymbolListsArrayString = gAPF & "\Symbol-Lists\*.txt"
             ThisFile = Dir$(SymbolListsArrayString)
             If ThisFile = "" Or DaySinceUpdate < 1 Then
                 cmdUpdateStandardSymLists.PerformClick()
@@ -52,7 +52,7 @@ Public Class frmSymbolLists
             x1 = "Load all local .txt files."
 
             List1.Items.Clear()
-            SymbolListsArrayString = gAPF & "\symbol-lists\*.txt"
+            SymbolListsArrayString = gAPF & "\Symbol-Lists\*.txt"
             ThisFile = Dir$(SymbolListsArrayString)   'look for the first .txt file 
             If ThisFile <> vbNullString Then
                 Do
@@ -116,7 +116,7 @@ Cleanup:
 
             gSymbolListName = List1.SelectedItem
             TempSymbolX1 = gSymbolListName & ".txt"
-            tempFilePath = gAPF & "\symbol-lists\" & TempSymbolX1
+            tempFilePath = gAPF & "\Symbol-Lists\" & TempSymbolX1
 
 
             X_2 = " Does the File Exist? "
@@ -285,7 +285,7 @@ GetOut:
 
             tempSymbolArray3 = List1.SelectedItem
             tempOutFile = tempSymbolArray3 & ".txt"
-            tempFilePath = gAPF & "\symbol-lists\" & tempOutFile
+            tempFilePath = gAPF & "\Symbol-Lists\" & tempOutFile
             X_1 = "Check for no symbols."
             ' An empty text box is not written, so the file on disk keeps its previous contents.
             If Len(txtSymbolList.Text) < 1 Then MsgBox("There were no symbols in the selected symbol file.") : GoTo GetOut
@@ -350,7 +350,7 @@ GetOut:
             Next
             X_1 = " Create the new empty symbol list file. "
             FileClose(1)
-            tempOutFile = gAPF & "\symbol-lists\" & TempSymbolX1 & ".txt"
+            tempOutFile = gAPF & "\Symbol-Lists\" & TempSymbolX1 & ".txt"
             FileOpen(1, tempOutFile, OpenMode.Output, OpenAccess.Default, OpenShare.Default, -1)
             FileClose(1)
 
@@ -426,7 +426,7 @@ GetOut:
             X_1 = " Define required variables. "
             TempSymbolX1 = txtTempName
             tempOutFile = TempSymbolX1 & ".txt"
-            tempFilePath = gAPF & "\symbol-lists\" & tempOutFile
+            tempFilePath = gAPF & "\Symbol-Lists\" & tempOutFile
 
             X_1 = " Load text file from edit box. "
 
@@ -487,7 +487,7 @@ GetOut:
             X_1 = " Delete the file. "
 
             TempSymbolX1 = tempSymbolArray3 & ".txt"
-            tempFilePath = gAPF & "\symbol-lists\" & TempSymbolX1
+            tempFilePath = gAPF & "\Symbol-Lists\" & TempSymbolX1
             If Dir$(tempFilePath) <> "" Then
                 Kill(tempFilePath)
             End If
@@ -593,9 +593,7 @@ GetOut:
                                 URLRequestString = "http://downloads.example/install-R9/download-files/Crypto/" & SymbolListsArray(CurrentListNumber)
                             End If
                             ' DownloadFile overwrites a local file of the same name, so local
-                            ' edits to a standard list are replaced. On the default
-                            ' case-insensitive Windows file system, "Symbol-Lists" and
-                            ' "symbol-lists" name the same folder.
+                            ' edits to a standard list are replaced.
                             FileRequestString = gAPF & "\Symbol-Lists\" & SymbolListsArray(CurrentListNumber)
 
                             Call WebClientX.DownloadFile(URLRequestString, FileRequestString)
@@ -622,7 +620,7 @@ GetOut:
 
             WriteMessage = "Load all local .txt files."
 
-            SymbolListsArrayString = gAPF & "\symbol-lists\*.txt"
+            SymbolListsArrayString = gAPF & "\Symbol-Lists\*.txt"
 
             ThisFile = Dir$(SymbolListsArrayString)   'look for the first .txt file 
             If ThisFile <> vbNullString Then
@@ -671,7 +669,7 @@ GetOut:
         Dim ExplorerNote As New ProcessStartInfo("explorer")
 
         ClickSound()
-        BrowseSymbolFolder = gAPF & "\symbol-lists"
+        BrowseSymbolFolder = gAPF & "\Symbol-Lists"
         ExplorerNote.Arguments = BrowseSymbolFolder
 
         System.Diagnostics.Process.Start(ExplorerNote)
