@@ -1,5 +1,6 @@
 #!/usr/bin/env bash
-# Installs what the program needs here (Debian packages) and builds it. Used by test.sh and start.sh.
+# Installs what the program needs here (Debian packages), builds it and starts the web stand-in
+# server (stubs/WebStandIn). Used by test.sh and start.sh.
 set -e
 cd "$(dirname "$0")"
 need=""
@@ -11,3 +12,4 @@ if [ -n "$need" ]; then
   DEBIAN_FRONTEND=noninteractive apt-get install -y -q $need
 fi
 dotnet build -nologo -v q "${1:-src/Ramp9Lite.vbproj}"
+bash stubs/WebStandIn/setup.sh

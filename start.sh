@@ -9,6 +9,6 @@ if [ -z "$DISPLAY" ]; then
   export DISPLAY=:5
   sleep 1
 fi
-export MONO_IOMAP=all APPDATA="${APPDATA:-$HOME/.ramp9lite-appdata}"
+export MONO_BROWSER_ENGINE=webkit MONO_IOMAP=all APPDATA="${APPDATA:-$HOME/.ramp9lite-appdata}"
 mkdir -p "$APPDATA"
 exec mono src/bin/Debug/net48/Ramp9Lite.exe

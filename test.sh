@@ -10,7 +10,7 @@ if [ -z "$DISPLAY" ]; then
   export DISPLAY=:97
   sleep 1
 fi
-export MONO_IOMAP=all APPDATA="$(mktemp -d)"
+export MONO_BROWSER_ENGINE=webkit MONO_IOMAP=all APPDATA="$(mktemp -d)"
 runner="$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 set +e
 mono "$runner" tests/bin/Debug/net48/Ramp9Lite.Tests.dll -noshadow | tee /tmp/ramp9-tests.log
