@@ -34,6 +34,46 @@ Public Module UIThread
         If failure IsNot Nothing Then Throw New Exception("Failed on the UI thread", failure)
     End Sub
 
+    ' Runs the UI thread's events until done() is true or the seconds pass; returns done().
+    Public Function PumpUntil(ByVal done As Func(Of Boolean), ByVal seconds As Integer) As Boolean
+        Dim t As Date = Now.AddSeconds(seconds)
+        Do Until done() Or Now > t
+            Application.DoEvents()
+            System.Threading.Thread.Sleep(50)
+        Loop
+        Return done()
+    End Function
+
+    ' Closes each message box the program shows, as a user would, and keeps its text.
+    Public DialogsSeen As New List(Of String)
+    Private mDismisser As Timer
+
+    Public Sub DismissMessageBoxes()
+        If mDismisser IsNot Nothing Then Exit Sub
+        mDismisser = New Timer With {.Interval = 200, .Enabled = True}
+        AddHandler mDismisser.Tick, Sub()
+                                        For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
+                                            If f.GetType().Name = "MessageBoxForm" Then
+                                                DialogsSeen.Add(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+                                                f.Close()
+                                            End If
+                                        Next
+                                    End Sub
+    End Sub
+
+    ' A fresh %APPDATA% for the program's start.
+    Public Function NewAppData() As String
+        Dim f As String = Path.Combine(Path.GetTempPath(), "r9appdata-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(f)
+        Environment.SetEnvironmentVariable("APPDATA", f)
+        Return f
+    End Function
+
+    ' A path under the repository's root.
+    Public Function RepoPath(ByVal relative As String) As String
+        Return Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../..", relative))
+    End Function
+
     ' A fresh application data folder with the folders the splash would make.
     Public Function NewAppFolder() As String
         Dim f As String = Path.Combine(Path.GetTempPath(), "r9test-" & Guid.NewGuid().ToString("N"))
