@@ -650,7 +650,7 @@ DisplayLines:
                         '*** Handle TopChartLine1
                         Section = " Output the Green Line. "
                         ticksize = ticksize + 1 ' Counter for annotation line color variable.
-                        Msg = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(ticksize)) & ".txt"
+                        Msg = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(ticksize)) & ".txt"
                         FileClose(1)
                         FileOpen(1, Msg, OpenMode.Output)
                         LineColorX = 0 ' Line 1 = Green
@@ -673,7 +673,7 @@ DisplayLines:
                         ' With the increment above, ticksize is 3 here. Red goes to
                         ' -BotChartLine-3, the center line to -4, and no -2 file is written.
                         ticksize = ticksize + 1 ' Counter for annotation line color variable.
-                        Msg = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(ticksize)) & ".txt"
+                        Msg = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(ticksize)) & ".txt"
                         FileClose(1)
                         FileOpen(1, Msg, OpenMode.Output)
                         LineColorX = 1 ' Line 2 = Red
@@ -690,7 +690,7 @@ DisplayLines:
                         '*** Handle TopChartLine3
                         Section = " Output the index center Line. "
                         ticksize = ticksize + 1 ' Counter for annotation line color variable.
-                        Msg = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(ticksize)) & ".txt"
+                        Msg = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(ticksize)) & ".txt"
                         FileClose(1)
                         FileOpen(1, Msg, OpenMode.Output)
                         LineColorX = 2  ' Line 3 = Center

@@ -363,7 +363,7 @@ SymbolLoop:
                     ' Str puts a leading space before positive numbers, which Trim removes.
                     ' FileNameEncode is used for both the .dat and BotChartLine names so the files
                     ' pair up by symbol.
-                    BotChartFileNameAndPath = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(LineNum)) & ".txt"
+                    BotChartFileNameAndPath = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(LineNum)) & ".txt"
                     FileSystem.FileClose(1)
                     FileSystem.FileOpen(1, BotChartFileNameAndPath, OpenMode.Output)
                     Dim FirstLineFlag As Boolean = True
@@ -518,7 +518,7 @@ SymbolLoop:
                     ' LineNum is set back to 0 at the end of every symbol, so this is always file
                     ' 1 for the symbol.
                     LineNum = LineNum + 1
-                    BotChartFileNameAndPath = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(LineNum)) & ".txt"
+                    BotChartFileNameAndPath = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(LineNum)) & ".txt"
                     FileSystem.FileClose(1)
                     FileSystem.FileOpen(1, BotChartFileNameAndPath, OpenMode.Output)
                     Dim FirstLineFlag As Boolean = True

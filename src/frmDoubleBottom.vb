@@ -1431,7 +1431,7 @@ L1:
                                     TopChartZs = TopChartZs + 1
                                     ' Each chart line file holds a name, the kind "line", an ARGB
                                     ' color, then one value per bar from bar 1.
-                                    arr = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(TopChartZs)) & ".txt"
+                                    arr = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(TopChartZs)) & ".txt"
                                     FileClose(1)
 
                                     FileOpen(1, arr, OpenMode.Output)
@@ -1450,7 +1450,7 @@ L1:
                                     section = " Output the MACD center Line. "
 
                                     TopChartZs = TopChartZs + 1
-                                    arr = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(TopChartZs)) & ".txt"
+                                    arr = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(TopChartZs)) & ".txt"
                                     FileClose(1)
                                     FileOpen(1, arr, OpenMode.Output)
                                     PaternFileWriteSignal = True
@@ -1492,7 +1492,7 @@ L1:
 
                             If chkShowMA.Checked = True Then
 
-                                arr = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-TopChartLine-1.txt"
+                                arr = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-TopChartLine-1.txt"
                                 FileClose(1)
                                 FileOpen(1, arr, OpenMode.Output)
                                 PrintLine(1, "Moving Average Line")
@@ -2186,7 +2186,7 @@ L7:
                                     section = " M - Output the MACD Line. "
 
                                     TopChartZs = TopChartZs + 1
-                                    arr = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(TopChartZs)) & ".txt"
+                                    arr = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(TopChartZs)) & ".txt"
                                     FileClose(1)
                                     FileOpen(1, arr, OpenMode.Output)
                                     PaternFileWriteSignal = True
@@ -2202,7 +2202,7 @@ L7:
                                     section = " M - Output the MACD center Line. "
 
                                     TopChartZs = TopChartZs + 1
-                                    arr = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(TopChartZs)) & ".txt"
+                                    arr = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(TopChartZs)) & ".txt"
                                     FileClose(1)
                                     FileOpen(1, arr, OpenMode.Output)
                                     PaternFileWriteSignal = True
@@ -2240,7 +2240,7 @@ L7:
 
                             If chkShowMA.Checked = True Then
 
-                                arr = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-TopChartLine-1.txt"
+                                arr = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-TopChartLine-1.txt"
                                 FileClose(1)
                                 FileOpen(1, arr, OpenMode.Output)
                                 PrintLine(1, "Moving Average Line")

@@ -858,7 +858,7 @@ DoneLookingWave5Failier1:
                                 Section = " Failed Downward Wave 5 - Output the MA Line. "
                                 ' The EMA line file holds a title, the word line, the color, and
                                 ' then one value per bar starting at bar 1.
-                                gTestfilename1 = gAPF & "\tempdataP\" & qq & "-TopChartLine-1.txt"
+                                gTestfilename1 = gAPF & "\tempdatap\" & qq & "-TopChartLine-1.txt"
                                 FileClose(1)
                                 FileOpen(1, gTestfilename1, OpenMode.Output, OpenAccess.Default, OpenShare.Default)
                                 PrintLine(1, "Moving Average Line")
@@ -1155,7 +1155,7 @@ DoneLookingWave5Failier2:
                                 FileClose(1)
 
                                 Section = " M - Output the MA Line. "
-                                gTestfilename1 = gAPF & "\tempdataP\" & qq & "-TopChartLine-1.txt"
+                                gTestfilename1 = gAPF & "\tempdatap\" & qq & "-TopChartLine-1.txt"
                                 FileClose(1)
                                 FileOpen(1, gTestfilename1, OpenMode.Output, OpenAccess.Default, OpenShare.Default)
                                 PrintLine(1, "Moving Average Line")

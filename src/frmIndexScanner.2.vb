@@ -1152,7 +1152,7 @@ Label4:
                     ' z numbers this symbol's bottom-chart line files from 1. Each file holds a
                     ' name, the word "line", a color, then one value per charted bar.
                     z = z + 1
-                    FSi = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
+                    FSi = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
                     FileClose(1)
                     FileOpen(1, FSi, OpenMode.Output)
 
@@ -1171,7 +1171,7 @@ Label4:
                     ' Print a center Line at 50 or 0.
                     DP = " Output the index center Line. "
                     z = z + 1
-                    FSi = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
+                    FSi = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
                     FileClose(1)
                     FileOpen(1, FSi, OpenMode.Output)
 
@@ -1212,7 +1212,7 @@ Label4:
 
                         DP = " Make Horizontal Line at LineValue. "
                         z = z + 1
-                        FSi = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
+                        FSi = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
                         FileClose(1)
                         FileOpen(1, FSi, OpenMode.Output)
                         PrintLine(1, "Line Value")
@@ -1227,7 +1227,7 @@ Label4:
 
                         DP = " Make Horizontal Line at MatchingLineValue.  "
                         z = z + 1
-                        FSi = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
+                        FSi = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
                         FileClose(1)
                         FileOpen(1, FSi, OpenMode.Output)
                         PrintLine(1, "Matching Line")
@@ -1316,7 +1316,7 @@ Label4:
 
                         DP = " Make Horizontal Crossing Line at LineValue. "
                         z = z + 1
-                        FSi = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
+                        FSi = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
                         FileClose(1)
                         FileOpen(1, FSi, OpenMode.Output)
                         PrintLine(1, "Line Value")
@@ -1331,7 +1331,7 @@ Label4:
 
                         DP = " Make Horizontal Crossing Line at MatchingLineValue.  "
                         z = z + 1
-                        FSi = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
+                        FSi = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
                         FileClose(1)
                         FileOpen(1, FSi, OpenMode.Output)
                         PrintLine(1, "Matching Line")
@@ -1502,7 +1502,7 @@ Label4:
                         ' The 0, -1, 100 and 101 lines are written for every divergence chart,
                         ' whatever the index.
                         z = z + 1
-                        FSi = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
+                        FSi = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
                         FileClose(1)
                         FileOpen(1, FSi, OpenMode.Output)
                         PrintLine(1, "Line Value " & Format(z, "0"))
@@ -1517,7 +1517,7 @@ Label4:
                         'Print the -1 Line
                         DP = " Make Horizontal Line at 0. "
                         z = z + 1
-                        FSi = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
+                        FSi = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
                         FileClose(1)
                         FileOpen(1, FSi, OpenMode.Output)
                         PrintLine(1, "Line Value " & Format(z, "0"))
@@ -1531,7 +1531,7 @@ Label4:
                         'Print the 100 Line
                         DP = " Make Horizontal Line at 100. "
                         z = z + 1
-                        FSi = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
+                        FSi = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
                         FileClose(1)
                         FileOpen(1, FSi, OpenMode.Output)
                         PrintLine(1, "Line Value " & Format(z, "0"))
@@ -1546,7 +1546,7 @@ Label4:
                         'Print the 101 Line
                         DP = " Make Horizontal Line at 100. "
                         z = z + 1
-                        FSi = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
+                        FSi = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
                         FileClose(1)
                         FileOpen(1, FSi, OpenMode.Output)
                         PrintLine(1, "Line Value " & Format(z, "0"))
@@ -1564,7 +1564,7 @@ Label4:
                         ' the value.
                         If Val(txtBullFirstMin.Text) > 0 Then
                             z = z + 1
-                            FSi = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
+                            FSi = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
                             FileClose(1)
                             FileOpen(1, FSi, OpenMode.Output)
                             PrintLine(1, "Line Value " & Format(z, "0"))
@@ -1579,7 +1579,7 @@ Label4:
                         DP = " Make Horizontal Line at txtBullFirstMax. "
                         If Val(txtBullFirstMax.Text) > 0 Then
                             z = z + 1
-                            FSi = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
+                            FSi = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
                             FileClose(1)
                             FileOpen(1, FSi, OpenMode.Output)
                             PrintLine(1, "Line Value " & Format(z, "0"))
@@ -1594,7 +1594,7 @@ Label4:
                         DP = " Make Horizontal Line at txtBullCurrentMin. "
                         If Val(txtBullCurrentMin.Text) > 0 Then
                             z = z + 1
-                            FSi = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
+                            FSi = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
                             FileClose(1)
                             FileOpen(1, FSi, OpenMode.Output)
                             PrintLine(1, "Line Value " & Format(z, "0"))
@@ -1610,7 +1610,7 @@ Label4:
                         DP = " Make Horizontal Line at txtBullCurrentMax. "
                         If Val(txtBullCurrentMax.Text) > 0 Then
                             z = z + 1
-                            FSi = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
+                            FSi = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
                             FileClose(1)
                             FileOpen(1, FSi, OpenMode.Output)
                             PrintLine(1, "Line Value " & Format(z, "0"))
@@ -1778,7 +1778,7 @@ Label4:
                         'Print the 0 Line
                         DP = " Make Horizontal Line at 0. "
                         z = z + 1
-                        FSi = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
+                        FSi = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
                         FileClose(1)
                         FileOpen(1, FSi, OpenMode.Output)
                         PrintLine(1, "Line Value " & Format(z, "0"))
@@ -1793,7 +1793,7 @@ Label4:
                         'Print the -1 Line
                         DP = " Make Horizontal Line at 0. "
                         z = z + 1
-                        FSi = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
+                        FSi = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
                         FileClose(1)
                         FileOpen(1, FSi, OpenMode.Output)
                         PrintLine(1, "Line Value " & Format(z, "0"))
@@ -1807,7 +1807,7 @@ Label4:
                         'Print the 100 Line
                         DP = " Make Horizontal Line at 100. "
                         z = z + 1
-                        FSi = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
+                        FSi = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
                         FileClose(1)
                         FileOpen(1, FSi, OpenMode.Output)
                         PrintLine(1, "Line Value " & Format(z, "0"))
@@ -1822,7 +1822,7 @@ Label4:
                         'Print the 101 Line
                         DP = " Make Horizontal Line at 100. "
                         z = z + 1
-                        FSi = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
+                        FSi = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
                         FileClose(1)
                         FileOpen(1, FSi, OpenMode.Output)
                         PrintLine(1, "Line Value " & Format(z, "0"))
@@ -1836,7 +1836,7 @@ Label4:
                         DP = " Make Horizontal Line at txtBearFirstMin. "
                         If Val(txtBearFirstMin.Text) > 0 Then
                             z = z + 1
-                            FSi = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
+                            FSi = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
                             FileClose(1)
                             FileOpen(1, FSi, OpenMode.Output)
                             PrintLine(1, "Line Value " & Format(z, "0"))
@@ -1851,7 +1851,7 @@ Label4:
                         DP = " Make Horizontal Line at txtBearFirstMax. "
                         If Val(txtBearFirstMax.Text) > 0 Then
                             z = z + 1
-                            FSi = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
+                            FSi = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
                             FileClose(1)
                             FileOpen(1, FSi, OpenMode.Output)
                             PrintLine(1, "Line Value " & Format(z, "0"))
@@ -1866,7 +1866,7 @@ Label4:
                         DP = " Make Horizontal Line at txtBearCurrentMin. "
                         If Val(txtBearCurrentMin.Text) > 0 Then
                             z = z + 1
-                            FSi = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
+                            FSi = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
                             FileClose(1)
                             FileOpen(1, FSi, OpenMode.Output)
                             PrintLine(1, "Line Value " & Format(z, "0"))
@@ -1882,7 +1882,7 @@ Label4:
                         DP = " Make Horizontal Line at txtBearCurrentMax. "
                         If Val(txtBearCurrentMax.Text) > 0 Then
                             z = z + 1
-                            FSi = gAPF & "\tempdataP\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
+                            FSi = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & "-BotChartLine-" & Trim(Str(z)) & ".txt"
                             FileClose(1)
                             FileOpen(1, FSi, OpenMode.Output)
                             PrintLine(1, "Line Value " & Format(z, "0"))

@@ -627,14 +627,14 @@ Label222:
 
             Section = " Open the Chart .CSV Data File. "
             FileName = FileNameEncode(gSymbolToPlot)
-            DirName = gAPF + "\tempDataP\" + FileName + ".csv"
+            DirName = gAPF + "\tempdatap\" + FileName + ".csv"
 
             ' When no .csv exists for the symbol, everything is skipped and the previous chart
             ' stays on screen. Only gfSymbolManuallySelected is reset at Label1234.
             DirName = Dir(DirName, FileAttribute.Normal) : If DirName = "" Then GoTo Label1234
 
             FileClose(11)
-            FileOpen(11, gAPF + "\tempDataP\" + FileName + ".csv", OpenMode.Input)
+            FileOpen(11, gAPF + "\tempdatap\" + FileName + ".csv", OpenMode.Input)
 
             Section = " Read the 7 header lines. "
             For RC = 1 To 7
@@ -898,7 +898,7 @@ labelskipdatfile1:
             Section = " Is a bottom chart required? "
             gfShowBottomChart = False
 
-            FileName = gAPF + "\tempdataP\" + FileNameEncode(gSymbolToPlot) + "-BotChartLine-1.txt"
+            FileName = gAPF + "\tempdatap\" + FileNameEncode(gSymbolToPlot) + "-BotChartLine-1.txt"
             ' A bottom area is created only when BotChartLine-1 exists. Files numbered 2 and up
             ' are ignored unless file 1 is also present.
             DirName = Dir(FileName, FileAttribute.Normal) : If DirName <> "" Then gfShowBottomChart = True
@@ -1145,7 +1145,7 @@ labelskipdatfile1:
             ' Numbers without a file are skipped, so the line file numbering may have gaps.
             For RC1 = 1 To 100
 
-                DirName = gAPF + "\tempdataP\" + FileNameEncode(gSymbolToPlot) + "-TopChartLine-" + Trim(Str(RC1)) + ".txt"
+                DirName = gAPF + "\tempdatap\" + FileNameEncode(gSymbolToPlot) + "-TopChartLine-" + Trim(Str(RC1)) + ".txt"
                 FileName = Dir(DirName, FileAttribute.Normal) : If FileName = "" Then Continue For
 
                 Section = " Open top chart extra line data file. "
@@ -1245,7 +1245,7 @@ labelskipdatfile1:
             If gfShowBottomChart = True Then
                 ' Only BotChartLine files 1 to 20 are read, matching CRecords.
                 For J = 1 To 20 ' Bottom chart indicators can be 1 to 20 lines.
-                    DirName = gAPF + "\tempdataP\" + FileNameEncode(gSymbolToPlot) + "-BotChartLine-" + Trim(Str(J)) + ".txt"
+                    DirName = gAPF + "\tempdatap\" + FileNameEncode(gSymbolToPlot) + "-BotChartLine-" + Trim(Str(J)) + ".txt"
                     FileName = Dir(DirName, FileAttribute.Normal) : If FileName = "" Then Continue For
 
                     Section = " Open bottom chart extra line data file. "
@@ -2095,7 +2095,7 @@ Label1234:
             ' Setting RC1 to 200 ends the loop at the first unused number. If files 1 to 100 all
             ' exist, OutputFile stays empty, FileOpen throws, and the Catch only logs it.
             For RC1 = 1 To 100
-                FileNameOnly = gAPF + "\tempdataP\" + FileNameEncode(gSymbolToPlot) + "-TopChartLine-" + Trim(Str(RC1)) + ".txt"
+                FileNameOnly = gAPF + "\tempdatap\" + FileNameEncode(gSymbolToPlot) + "-TopChartLine-" + Trim(Str(RC1)) + ".txt"
                 DirName = Dir(FileNameOnly, FileAttribute.Normal)
                 If DirName = "" Then
                     OutputFile = FileNameOnly

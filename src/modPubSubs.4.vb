@@ -505,7 +505,7 @@ Line1:
     End Function
 
     ''' <summary>
-    ''' Writes the current symbol's bars, newest first, to a csv under tempDataP and opens the chart
+    ''' Writes the current symbol's bars, newest first, to a csv under tempdatap and opens the chart
     ''' window.
     ''' </summary>
     Public Sub MakeChart()
@@ -552,7 +552,7 @@ Line1:
             ' The file is overwritten on each call. Records 1 to 7 hold header fields, then each
             ' bar is one line numbered from 8. Dates are written as whole numbers and prices to
             ' ten decimals.
-            FileOpen(1, gAPF & "\tempDataP\" & fileSymbol & ".csv", OpenMode.Output)
+            FileOpen(1, gAPF & "\tempdatap\" & fileSymbol & ".csv", OpenMode.Output)
             PrintLine(1, "1," & gSymbolToPlot & ",")
             PrintLine(1, "2," & gCompanyName & ",")
             PrintLine(1, "3," & Format(gChartBars, "0") & ",")
