@@ -396,8 +396,6 @@ Label222:
                 lstSymbols.SetSelected(Index, True)
             End If
 
-            TLPlot()
-
         Catch ex As Exception
             gE = "Error in sub " + ThisSubName + vbCrLf + "Section = " + Section + vbCrLf + "Error = " + ex.ToString
             If gD = 1 Then MsgBox(gE)
@@ -414,8 +412,9 @@ Label222:
 
             Index = lstSymbols.SelectedIndex
             Index = Index + 1
-            ' At the end of the list the selection stays on the last item. Setting the same index
-            ' raises no change event, so the TLPlot call below is what redraws in that case.
+            ' Setting a new index raises lstSymbols_SelectedIndexChanged, which plots it. At the end
+            ' of the list the selection stays on the last item and raises no change event, so
+            ' TLPlot redraws in that case.
             If Index <= lstSymbols.Items.Count - 1 Then
                 lstSymbols.SelectedIndex = Index
                 lstSymbols.SetSelected(Index, True)
@@ -423,9 +422,8 @@ Label222:
                 Index = lstSymbols.Items.Count - 1
                 lstSymbols.SelectedIndex = Index
                 lstSymbols.SetSelected(Index, True)
+                TLPlot()
             End If
-
-            TLPlot()
 
         Catch ex As Exception
             gE = "Error in sub " + ThisSubName + vbCrLf + "Section = " + Section + vbCrLf + "Error = " + ex.ToString
@@ -1418,11 +1416,11 @@ labelskipdatfile2:
 
             Section = " Define the image file name and text. "
             If gRealTimeData = False Then
-                FileName = gSymbol + " " + Chart1.ChartAreas(0).AxisX.Title + " " + modPubSubs.DateMDYString(cDates(gfChartNumBars))
-                Message2 = gSymbol + " " + Chart1.ChartAreas(0).AxisX.Title + " " + modPubSubs.DateMDYString(cDates(gfChartNumBars))
+                FileName = gSymbolToPlot + " " + Chart1.ChartAreas(0).AxisX.Title + " " + modPubSubs.DateMDYString(cDates(gfChartNumBars))
+                Message2 = gSymbolToPlot + " " + Chart1.ChartAreas(0).AxisX.Title + " " + modPubSubs.DateMDYString(cDates(gfChartNumBars))
             Else
-                FileName = gSymbol + " " + Chart1.ChartAreas(0).AxisX.Title + " " + BottomChartFooter
-                Message2 = gSymbol + " " + Chart1.ChartAreas(0).AxisX.Title + " " + BottomChartFooter
+                FileName = gSymbolToPlot + " " + Chart1.ChartAreas(0).AxisX.Title + " " + BottomChartFooter
+                Message2 = gSymbolToPlot + " " + Chart1.ChartAreas(0).AxisX.Title + " " + BottomChartFooter
             End If
             ' The two Replace passes shrink runs of up to four dashes to one, for example "----"
             ' becomes "--" and then "-".
