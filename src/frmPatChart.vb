@@ -1412,7 +1412,7 @@ labelskipdatfile2:
             ' every plot and then copied under the per-chart name.
             Dim bitMap1 As New Bitmap(Chart1.Width, Chart1.Height)
             Chart1.DrawToBitmap(bitMap1, Chart1.DisplayRectangle)
-            bitMap1.Save(gAPF + "\SourceImage.jpeg", System.Drawing.Imaging.ImageFormat.Jpeg)
+            bitMap1.Save(Replace(gAPF + "\SourceImage.jpeg", "\", IO.Path.DirectorySeparatorChar), System.Drawing.Imaging.ImageFormat.Jpeg)
 
             Section = " Define the image file name and text. "
             If gRealTimeData = False Then

@@ -16,6 +16,7 @@ Public Class StartTests
         OnUI(Sub()
                  Dim appData As String = NewAppData()
                  gDataSource = "internet1"   ' as at a fresh start; other tests load text files
+                 Forms.RampForm1.lstSymbols.Items.Clear()
                  DismissMessageBoxes()
                  DialogsSeen.Clear()
                  Forms.frmSplash.Show()

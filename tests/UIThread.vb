@@ -79,6 +79,7 @@ Public Module UIThread
         Dim f As String = Path.Combine(Path.GetTempPath(), "r9test-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Path.Combine(f, "Scanner-Settings"))
         Directory.CreateDirectory(Path.Combine(f, "output"))
+        Directory.CreateDirectory(Path.Combine(f, "Chart-Images"))
         Return f
     End Function
 

@@ -1,0 +1,80 @@
+Imports System.Windows.Forms.DataVisualization.Charting
+
+Public Class ChartTests
+
+    Private ReadOnly Property Forms As Global.Ramp9Lite.My.MyProject.MyForms
+        Get
+            Return Global.Ramp9Lite.My.MyProject.Forms
+        End Get
+    End Property
+
+    ' 80 daily bars, newest first, wobbling around 100; bar 1 of ENG engulfs bar 2.
+    Private Sub WriteSymbols(ByVal folder As String)
+        For Each sym As String In {"ENG", "NOPE"}
+            Dim r As New List(Of String)
+            For i As Integer = 1 To 80
+                Dim d As String = Format(New Date(2024, 6, 1).AddDays(-i), "yyyyMMdd")
+                Dim cl As Single = 100 + (i Mod 7) * 0.5!
+                Dim o As Single = cl - 0.25!
+                If i = 2 Then o = 101 : cl = 100.5!
+                If i = 1 And sym = "ENG" Then o = 99.5! : cl = 103
+                r.Add(d & "," & o & "," & Math.Max(o, cl) + 0.5! & "," & Math.Min(o, cl) - 0.5! & "," & cl & "," & (5000 + i))
+            Next
+            File.WriteAllLines(Path.Combine(folder, sym & ".txt"), r)
+        Next
+        gDataSource = "Files"
+        gTextDataFolder = folder
+        gDataFolder = folder & "\none"
+        gTextFileFirstLine = 1
+        gTextFilesAscending = "descending"
+    End Sub
+
+    <Fact>
+    Public Sub CandlesScanFindsChartsAndSavesTheEngulfingSymbol()
+        OnUI(Sub()
+                 gAPF = NewAppFolder()
+                 WriteSymbols(gAPF)
+                 Forms.RampForm1.lstSymbols.Items.Clear()
+                 Forms.RampForm1.lstSymbols.Items.AddRange({"ENG", "NOPE"})
+                 gScannerName = "Candles"
+                 LoadScannerForm()
+                 Forms.frmCandles.chkBullishEngulfing.Checked = True
+                 Forms.frmCandles.cmdStartScan.PerformClick()
+
+                 Assert.Equal({"ENG"}, Forms.frmPatChart.lstSymbols.Items.Cast(Of String).ToArray())
+                 Assert.Contains("ENG", File.ReadAllText(Path.Combine(gAPF, "output/Candles.txt")))
+                 Assert.Single(Directory.GetFiles(Path.Combine(gAPF, "Chart-Images"), "ENG*.jpeg"))
+                 ' The newest candle is the file's bar 1: high, low, open, close.
+                 Dim candles As Series = Forms.frmPatChart.Chart1.Series.Cast(Of Series).First(Function(s) s.ChartType = SeriesChartType.Candlestick)
+                 Dim newest As DataPoint = candles.Points(candles.Points.Count - 1)
+                 Assert.Equal({103.5, 99.0, 99.5, 103.0}, newest.YValues)
+                 CloseAllScanners()
+             End Sub)
+    End Sub
+
+    ' The pixel whose axis value is nearest to v.
+    Private Function PixelAt(ByVal a As Axis, ByVal v As Double, ByVal size As Integer) As Integer
+        Return Enumerable.Range(0, size).OrderBy(Function(p) Math.Abs(a.PixelPositionToValue(p) - v)).First()
+    End Function
+
+    <Fact>
+    Public Sub MouseReadoutShowsTheDateAndPriceUnderThePointer()
+        OnUI(Sub()
+                 gAPF = NewAppFolder()
+                 WriteSymbols(gAPF)
+                 gSymbol = "ENG"
+                 LoadHistDataArrays()
+                 MakeChart()
+                 Dim chart As Chart = Forms.frmPatChart.Chart1
+                 Dim n As Integer = chart.Series.Cast(Of Series).First(Function(s) s.ChartType = SeriesChartType.Candlestick).Points.Count
+                 Dim x As Integer = PixelAt(chart.ChartAreas(0).AxisX, n, chart.Width)
+                 Dim y As Integer = PixelAt(chart.ChartAreas(0).AxisY, 103, chart.Height)
+                 GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(chart, {New MouseEventArgs(MouseButtons.None, 0, x, y, 0)})
+                 Dim readout() As String = Split(Forms.frmPatChart.lblXY.Text, "  ")
+                 Assert.Equal(DateMDYString(20240531), readout(0))
+                 Assert.Equal(103.0, Val(readout(1)), 0)
+                 Forms.frmPatChart.Close()
+             End Sub)
+    End Sub
+
+End Class
