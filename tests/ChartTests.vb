@@ -52,6 +52,21 @@ Public Class ChartTests
              End Sub)
     End Sub
 
+    <Fact>
+    Public Sub GoChartsATypedSymbolWithItsSupportAndResistance()
+        OnUI(Sub()
+                 gAPF = NewAppFolder()
+                 WriteSymbols(gAPF)
+                 Forms.frmPatChart.Show()
+                 Forms.frmPatChart.txtBobChartSymbol.Text = "ENG"
+                 Forms.frmPatChart.cmdGo.PerformClick()
+                 Assert.Equal({"ENG"}, Forms.frmPatChart.lstSymbols.Items.Cast(Of String).ToArray())
+                 Assert.Contains("Sup. = 99.25   Res. = 103.5", Forms.frmPatChart.Chart1.ChartAreas(0).AxisX.Title)
+                 Assert.True(Forms.frmPatChart.Chart1.Annotations.OfType(Of LineAnnotation).Count() >= 2)
+                 Forms.frmPatChart.Close()
+             End Sub)
+    End Sub
+
     ' The pixel whose axis value is nearest to v.
     Private Function PixelAt(ByVal a As Axis, ByVal v As Double, ByVal size As Integer) As Integer
         Return Enumerable.Range(0, size).OrderBy(Function(p) Math.Abs(a.PixelPositionToValue(p) - v)).First()
@@ -62,6 +77,7 @@ Public Class ChartTests
         OnUI(Sub()
                  gAPF = NewAppFolder()
                  WriteSymbols(gAPF)
+                 gScannerName = "Candles"   ' MakeChart as the Candles scan calls it
                  gSymbol = "ENG"
                  LoadHistDataArrays()
                  MakeChart()

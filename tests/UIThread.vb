@@ -74,12 +74,13 @@ Public Module UIThread
         Return Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../..", relative))
     End Function
 
-    ' A fresh application data folder with the folders the splash would make.
+    ' A fresh application data folder with the folders the splash and the scanners would make.
     Public Function NewAppFolder() As String
         Dim f As String = Path.Combine(Path.GetTempPath(), "r9test-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Path.Combine(f, "Scanner-Settings"))
         Directory.CreateDirectory(Path.Combine(f, "output"))
         Directory.CreateDirectory(Path.Combine(f, "Chart-Images"))
+        Directory.CreateDirectory(Path.Combine(f, "tempdatap"))
         Return f
     End Function
 
