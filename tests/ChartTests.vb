@@ -2,11 +2,6 @@ Imports System.Windows.Forms.DataVisualization.Charting
 
 Public Class ChartTests
 
-    Private ReadOnly Property Forms As Global.Ramp9Lite.My.MyProject.MyForms
-        Get
-            Return Global.Ramp9Lite.My.MyProject.Forms
-        End Get
-    End Property
 
     ' 80 daily bars, newest first, wobbling around 100; bar 1 of ENG engulfs bar 2.
     Private Sub WriteSymbols(ByVal folder As String)

@@ -11,10 +11,10 @@ Public Class ScanListTests
     Public Sub PickingAScannerOpensItAndCloseAllScannersClosesIt()
         OnUI(Sub()
                  gAPF = NewAppFolder()
-                 Global.Ramp9Lite.My.MyProject.Forms.frmScanList.Show()
+                 Forms.frmScanList.Show()
                  Application.DoEvents()
-                 Assert.Equal(13, Global.Ramp9Lite.My.MyProject.Forms.frmScanList.lstScanners.Items.Count)
-                 Global.Ramp9Lite.My.MyProject.Forms.frmScanList.lstScanners.SelectedItem = "Murrey-Math"
+                 Assert.Equal(13, Forms.frmScanList.lstScanners.Items.Count)
+                 Forms.frmScanList.lstScanners.SelectedItem = "Murrey-Math"
                  Application.DoEvents()
                  Assert.Equal("Murrey-Math", gScannerName)
                  Assert.Equal("frmMurreyMath", gScannerFormName)

@@ -1,11 +1,5 @@
 Public Class StartTests
 
-    ' The program's default form instances of the UI thread.
-    Private ReadOnly Property Forms As Global.Ramp9Lite.My.MyProject.MyForms
-        Get
-            Return Global.Ramp9Lite.My.MyProject.Forms
-        End Get
-    End Property
 
     Private Function IsOpen(ByVal name As String) As Boolean
         Return Application.OpenForms.Cast(Of Form).Any(Function(f) f.Name = name)

@@ -61,6 +61,13 @@ Public Module UIThread
                                     End Sub
     End Sub
 
+    ' The program's default form instances of the calling (UI) thread.
+    Friend ReadOnly Property Forms As Global.Ramp9Lite.My.MyProject.MyForms
+        Get
+            Return Global.Ramp9Lite.My.MyProject.Forms
+        End Get
+    End Property
+
     ' A fresh %APPDATA% for the program's start.
     Public Function NewAppData() As String
         Dim f As String = Path.Combine(Path.GetTempPath(), "r9appdata-" & Guid.NewGuid().ToString("N"))
