@@ -73,7 +73,7 @@ WaitForReady:
 
             ObjectName = " Define the document body as s. "
 
-            After = WebBrowser1.Document.DomDocument.body.innerhtml
+            After = WebBrowser1.Document.Body.InnerHtml
 
             ObjectName = " Define and insert the new date string. "
 
@@ -90,7 +90,7 @@ WaitForReady:
                 Dim pattern As String = "ddd MMM. d"
                 Part2 = NewDate.ToString(pattern)
                 Part4 = Part1 + Part2 + Part3
-                WebBrowser1.Document.DomDocument.body.innerhtml = Part4
+                WebBrowser1.Document.Body.InnerHtml = Part4
             End If
 
             ' Leaves the Try so a loaded page skips the Close below.

@@ -177,7 +177,7 @@ BadUpdateFile:
 CombineFiles:
 
             strDims = " Merge New and Old data.  Is there a local large .csv historical data file? "
-            strL2 = gAPF & "\Inetdata\" & gSymbol & ".csv"
+            strL2 = gAPF & "\InetData\" & gSymbol & ".csv"
             strUpdateFile = Dir(strL2, vbNormal)
             ' Dir returns only the file name, so a match confirms the large file exists before
             ' merging. Without it the full file is downloaded.
@@ -185,7 +185,7 @@ CombineFiles:
 
             strDims = " Merge update into the large local historical data .csv file? "
             RecCnt = 0
-            strL2 = gAPF & "\Inetdata\" & gSymbol & ".csv"
+            strL2 = gAPF & "\InetData\" & gSymbol & ".csv"
             FileClose(10)
             FileOpen(10, strL2, OpenMode.Input, OpenAccess.Default)
             Do Until EOF(10) = True

@@ -867,7 +867,7 @@ NextSearchBar:
             ' --------------------------------------------------------- '
             section = " Delete the Raw-symbol file from the Google-Data folder. "
             ' --------------------------------------------------------- '
-            parsetext = gAPF & "\google-Data\Raw-" & gSymbol & ".csv"
+            parsetext = gAPF & "\Google-Data\Raw-" & gSymbol & ".csv"
             csym = Dir$(parsetext, FileAttribute.Normal)
             If csym <> "" Then Kill(parsetext)
 

@@ -69,17 +69,6 @@ Public Class StartTests
     End Function
 
     ' Replaces a file the web stand-in serves while work() runs.
-    Private Sub WithServedFile(ByVal relative As String, ByVal text As String, ByVal work As Action)
-        Dim f As String = RepoPath("stubs/WebStandIn/data/" & relative)
-        Dim keep As String = File.ReadAllText(f)
-        Try
-            File.WriteAllText(f, text)
-            work()
-        Finally
-            File.WriteAllText(f, keep)
-        End Try
-    End Sub
-
     <Fact>
     Public Sub KillCodeOnTheProductPageEndsTheProgram()
         Dim appData As String = Path.Combine(Path.GetTempPath(), "r9kill-" & Guid.NewGuid().ToString("N"))

@@ -81,6 +81,18 @@ Public Module UIThread
         Return Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../..", relative))
     End Function
 
+    ' Runs work while the web stand-in serves text as its data file at relative (under data/).
+    Public Sub WithServedFile(ByVal relative As String, ByVal text As String, ByVal work As Action)
+        Dim f As String = RepoPath("stubs/WebStandIn/data/" & relative)
+        Dim keep As String = File.ReadAllText(f)
+        Try
+            File.WriteAllText(f, text)
+            work()
+        Finally
+            File.WriteAllText(f, keep)
+        End Try
+    End Sub
+
     ' A fresh application data folder with the folders the splash and the scanners would make.
     Public Function NewAppFolder() As String
         Dim f As String = Path.Combine(Path.GetTempPath(), "r9test-" & Guid.NewGuid().ToString("N"))

@@ -47,11 +47,14 @@ Namespace Mono.WebKit
             Return ""
         End Function
 
-        Public ReadOnly Property InnerHTML As String
+        Public Property InnerHTML As String
             Get
                 If Tag = "body" Then Return Page.BodyHtml()
                 Return ""
             End Get
+            Set(ByVal value As String)
+                If Tag = "body" Then Page.SetBody(value)
+            End Set
         End Property
 
         Public Property OuterHTML As String

@@ -194,6 +194,13 @@ Namespace Mono.WebKit
             Return Html
         End Function
 
+        ' HtmlElement.InnerHtml set on the body: the page keeps its head and shows the new body.
+        Friend Sub SetBody(ByVal lBody As String)
+            Dim m As Match = Regex.Match(Html, "(<body[^>]*>).*?(</body>|$)", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+            If m.Success Then Html = Html.Substring(0, m.Index) & m.Groups(1).Value & lBody & "</body>" & Html.Substring(m.Index + m.Length) Else Html = lBody
+            If Not Host Is Nothing Then Host.Invalidate()
+        End Sub
+
         ' Draws the page's text plainly on the control.
         Private Sub DrawPage(ByVal sender As Object, ByVal e As PaintEventArgs)
             Dim s As String = Regex.Replace(BodyHtml(), "<(script|style)[^>]*>.*?</\1>", "", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
