@@ -120,4 +120,16 @@ Public Class DataSourceTests
              End Sub)
     End Sub
 
+    <Fact>
+    Public Sub OffersPageShowsTheCouponWithItsEndDate()
+        OnUI(Sub()
+                 gDayZero = Now.AddDays(-5)
+                 Forms.frmWebPage1.Show()
+                 Dim body As String = Forms.frmWebPage1.WebBrowser1.Document.Body.InnerHtml
+                 Assert.Contains("Special Offer 2", body)
+                 Assert.Contains("This offer ends " & gDayZero.AddDays(10).ToString("ddd MMM. d") & ".", body)
+                 Forms.frmWebPage1.Close()
+             End Sub)
+    End Sub
+
 End Class

@@ -170,14 +170,14 @@ Module WebStandIn
         Return Encoding.UTF8.GetBytes(sb.ToString())
     End Function
 
-    ' currencies/<slug>/historical-data/ : the coin's page with its daily bars newest first in a
+    ' currencies/<slug>/historical-data/ (slug in any case): the coin's page with its daily bars newest first in a
     ' table; ?start=yyyymmdd&end=yyyymmdd gives the bars of those days, without it the last 30.
     ' The current price and volume are the newest bar's close and volume.
     Function CoinMarketCap(host As String, path As String, query As String, ByRef ltype As String) As Byte()
         Dim m As Match = Regex.Match(path, "^/currencies/([^/]+)/historical-data/?$")
         If Not m.Success Then Return DataFile(host, path, ltype)
         Dim title As String = ""
-        Dim rows As List(Of String()) = PriceFile(host, m.Groups(1).Value, title)
+        Dim rows As List(Of String()) = PriceFile(host, LCase(m.Groups(1).Value), title)
         If rows Is Nothing Then Return Nothing
         Dim pick As List(Of String())
         If QueryValue(query, "start") <> "" Then
