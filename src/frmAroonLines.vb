@@ -306,7 +306,7 @@ Public Class frmAroonLines
                 frmPatChart.lstSymbols.Items.Clear()
 
                 Section = " Check to see if a symbol exist "
-                If RampForm1.lstSymbols.Items(0) = "" Then Exit Sub
+                If RampForm1.lstSymbols.Items.Count = 0 OrElse RampForm1.lstSymbols.Items(0) = "" Then Exit Sub
 
                 ' Delete all tempdatap files.
                 Section = " Delete all tempdatap files. "
@@ -763,6 +763,10 @@ Skip:
 
             Section = " Loop "
         Loop While RampForm1.chkLoop.Checked = True ' Main Toggle Loop End.
+    End Sub
+
+    Private Sub cmdStopScan_Click(sender As Object, e As EventArgs) Handles cmdStopScan.Click
+        gAbort = True
     End Sub
 
 End Class

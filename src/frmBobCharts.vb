@@ -80,10 +80,8 @@ SymbolLoop:
 
             ' Check to see if a symbol exist 
             Section = " Check to see if a symbol exist "
-            ' If the list has no items at all, Items(0) throws. The Catch below only records gE,
-            ' so the filter check and file cleanup are skipped and the sub carries on into the
-            ' symbol loop.
-            If RampForm1.lstSymbols.Items(0) = "" Then Exit Sub
+            ' An empty list ends the scan before any files are touched.
+            If RampForm1.lstSymbols.Items.Count = 0 OrElse RampForm1.lstSymbols.Items(0) = "" Then Exit Sub
 
             ' Check to see if two filters are requested. 
             Section = " Check to see if two filters are requested. "

@@ -216,7 +216,7 @@ Public Class frmCSVFiles
 
             gE = " Check to see if a symbol exist "
             ' If the first symbol entry is empty, the scan ends before any files are deleted.
-            If RampForm1.lstSymbols.Items(0) = "" Then
+            If RampForm1.lstSymbols.Items.Count = 0 OrElse RampForm1.lstSymbols.Items(0) = "" Then
                 Exit Sub
             End If
 

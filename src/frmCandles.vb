@@ -240,7 +240,7 @@ Top:
             gSection = " Clear frmPatChart.lstSymbols "
             frmPatChart.lstSymbols.Items.Clear()
             gSection = " Check to see if a symbol exist "
-            If RampForm1.lstSymbols.Items(0) = "" Then Exit Sub
+            If RampForm1.lstSymbols.Items.Count = 0 OrElse RampForm1.lstSymbols.Items(0) = "" Then Exit Sub
             gSection = " Delete all tempdatap files. "
             ' Dir with the Directory attribute returns the folder name when the folder exists. Any
             ' other result means it must be created.

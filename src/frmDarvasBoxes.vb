@@ -344,7 +344,7 @@ QuickLoadRestartPoint:
             ' Check to see if at least one symbol exist.
             cSection = " Check to see if a symbol exist "
             ' An empty first entry on RampForm1 ends the scan before any files are touched.
-            If RampForm1.lstSymbols.Items(0) = "" Then Exit Sub
+            If RampForm1.lstSymbols.Items.Count = 0 OrElse RampForm1.lstSymbols.Items(0) = "" Then Exit Sub
 
             cSection = " Delete all tempdatap files. "
             ' Dir with FileAttribute.Directory returns the folder's name when the folder exists.

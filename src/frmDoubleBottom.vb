@@ -510,6 +510,7 @@ Public Class frmDoubleBottom
 
         Dim FileDirectory As String = ""
         Dim PaternFileWriteSignal As Boolean = False
+        Dim DatKept As String = Nothing
 
         Dim BottomChartYMax As Single = 0
         Dim BottomChartYMin As Single = 0
@@ -573,7 +574,7 @@ L1:
 
             section = " Check to see if a symbol exist "
             ' A blank first entry ends the scan before any files are touched.
-            If RampForm1.lstSymbols.Items(0) = "" Then Exit Sub
+            If RampForm1.lstSymbols.Items.Count = 0 OrElse RampForm1.lstSymbols.Items(0) = "" Then Exit Sub
 
             section = " Delete all tempdatap files. "
             ' Dir with the Directory attribute returns the folder name when the folder exists.
@@ -717,6 +718,10 @@ L1:
                         ' i is the bars-back offset passed on as gFractalz.
                         For i = 1 To Val(txtBarsBack.Text)
 
+                            section = " Keep the .dat as it is before this bars-back test. "
+                            FilePath = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & ".dat"
+                            DatKept = Nothing
+                            If Dir(FilePath, FileAttribute.Normal) <> "" Then DatKept = My.Computer.FileSystem.ReadAllText(FilePath)
 
                             section = " Define the Up Fractal Array. "
 
@@ -1604,6 +1609,7 @@ L1:
 
 ' Reached when the W test fails or no W class matches.
 L7:
+                            RestoreDat(DatKept)
 
                             If chkPotentialTop.Checked = True Or chkConfirmedTop.Checked = True Or chkTriggeredTop.Checked = True Then
 
@@ -2340,6 +2346,7 @@ L7:
 
 ' Both the W and M tests have failed for this i, so the next bars-back value is tried.
 L14:
+                            RestoreDat(DatKept)
                             Continue For
 
 L15:
@@ -2449,6 +2456,20 @@ L16:
         If RampForm1.chkLoop.Checked Then GoTo L1
 
 
+    End Sub
+
+    ''' <summary>
+    ''' Takes back the lines a failed W or M test wrote: the symbol's .dat returns to what it held
+    ''' before the test (no file when DatKept is Nothing).
+    ''' </summary>
+    Private Sub RestoreDat(ByVal DatKept As String)
+        Dim FilePath As String = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & ".dat"
+        FileClose(1)
+        If DatKept Is Nothing Then
+            If Dir(FilePath, FileAttribute.Normal) <> "" Then Kill(FilePath)
+        Else
+            My.Computer.FileSystem.WriteAllText(FilePath, DatKept, False)
+        End If
     End Sub
 
 End Class

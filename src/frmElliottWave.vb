@@ -383,7 +383,7 @@ do1:
 
             Section = " Check to see if a symbol exist "
             ' An empty first entry in the symbol list ends the scan.
-            If RampForm1.lstSymbols.Items(0) = "" Then
+            If RampForm1.lstSymbols.Items.Count = 0 OrElse RampForm1.lstSymbols.Items(0) = "" Then
                 Exit Sub
             End If
 

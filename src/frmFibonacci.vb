@@ -453,7 +453,7 @@ LoopToStart:
             frmPatChart.lstSymbols.Items.Clear()
 
             mySection = " Check to see if a symbol exist "
-            If RampForm1.lstSymbols.Items(0) = "" Then Exit Sub
+            If RampForm1.lstSymbols.Items.Count = 0 OrElse RampForm1.lstSymbols.Items(0) = "" Then Exit Sub
 
             mySection = " Delete all tempdatap files. "
             myMsgFolderName = Dir(gAPF + "\tempdatap", vbDirectory)

@@ -259,7 +259,7 @@ start_over:
             '************************************************************************************************
             sSection = " Check to see if a symbol exist "
             '************************************************************************************************
-            If RampForm1.lstSymbols.Items(0) = "" Then Exit Sub
+            If RampForm1.lstSymbols.Items.Count = 0 OrElse RampForm1.lstSymbols.Items(0) = "" Then Exit Sub
 
             '************************************************************************************************
             sSection = " Delete all tempdatap files. "

@@ -90,9 +90,8 @@ label1:
             frmPatChart.lstSymbols.Items.Clear()
 
             Section = " Check to see if a symbol exist "
-            ' Items(0) throws on an empty list. The catch below records that and the scan carries
-            ' on.
-            If RampForm1.lstSymbols.Items(0) = "" Then Exit Sub
+            ' An empty list ends the scan.
+            If RampForm1.lstSymbols.Items.Count = 0 OrElse RampForm1.lstSymbols.Items(0) = "" Then Exit Sub
 
             Section = " Delete all tempdatap files. "
             ' Dir with vbDirectory returns the folder name when it exists. The comparison ignores

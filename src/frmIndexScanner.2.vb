@@ -185,7 +185,7 @@ Loop_01:
 
             DP = " Check To see If a symbol exist "
             ' An empty first entry in the symbol list ends the scan.
-            If RampForm1.lstSymbols.Items(0) = "" Then Return
+            If RampForm1.lstSymbols.Items.Count = 0 OrElse RampForm1.lstSymbols.Items(0) = "" Then Return
 
             DP = " Delete all tempdatap files. "
             ' Dir with the Directory attribute returns the folder name when the folder exists.

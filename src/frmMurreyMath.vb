@@ -403,7 +403,7 @@ StartSymbol:
 
             lSect = " Check to see if a symbol exist "
             ' An empty first entry ends the scan before any files are touched.
-            If (RampForm1.lstSymbols.Items(0) = "") Then Exit Sub
+            If (RampForm1.lstSymbols.Items.Count = 0 OrElse RampForm1.lstSymbols.Items(0) = "") Then Exit Sub
 
             lSect = " Delete all tempdatap files. "
             ' Dir returns the folder name only when tempdatap exists. Its files are deleted

@@ -289,7 +289,7 @@ Hell:
 			frmPatChart.lstSymbols.Items.Clear()
 			Sect = " Check to see if a symbol exist "
 			' An empty first symbol ends the scan before any files are deleted.
-			If RampForm1.lstSymbols.Items(0) = "" Then
+			If RampForm1.lstSymbols.Items.Count = 0 OrElse RampForm1.lstSymbols.Items(0) = "" Then
 				Exit Sub
 			End If
 			Sect = " Delete all tempdatap files. "
