@@ -48,6 +48,27 @@ Public Class ChartTests
     End Sub
 
     <Fact>
+    Public Sub AnEmptySymbolListFindsNothing()
+        OnUI(Sub()
+                 gAPF = NewAppFolder()
+                 WriteSymbols(gAPF)
+                 Forms.RampForm1.lstSymbols.Items.Clear()
+                 Forms.RampForm1.lstSymbols.Items.Add("ENG")
+                 gScannerName = "Candles"
+                 LoadScannerForm()
+                 Forms.frmCandles.chkBullishEngulfing.Checked = True
+                 Forms.frmCandles.cmdStartScan.PerformClick()
+                 Assert.Equal(1, Forms.RampForm1.lstSymbolsFound.Items.Count)
+                 ' The same scan on an emptied list does not rescan the last one.
+                 Forms.RampForm1.lstSymbols.Items.Clear()
+                 Forms.frmCandles.cmdStartScan.PerformClick()
+                 Assert.Equal(0, Forms.RampForm1.lstSymbolsFound.Items.Count)
+                 Assert.Equal(0, Forms.frmPatChart.lstSymbols.Items.Count)
+                 CloseAllScanners()
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub GoChartsATypedSymbolWithItsSupportAndResistance()
         OnUI(Sub()
                  gAPF = NewAppFolder()

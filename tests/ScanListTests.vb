@@ -26,4 +26,29 @@ Public Class ScanListTests
              End Sub)
     End Sub
 
+    <Theory>
+    <InlineData("Aroon-Lines", "frmAroonLines", "txtBarsBack")>
+    <InlineData("BobCharts", "frmBobCharts", "txtStartDay")>
+    <InlineData("Candles", "frmCandles", "txtBarsBack")>
+    <InlineData("CSVFiles", "frmCSVFiles", "txtBarsBack")>
+    <InlineData("DarvasBoxes", "frmDarvasBoxes", "txtBarsBack")>
+    <InlineData("DoubleBottom", "frmDoubleBottom", "txtBarsBack")>
+    Public Sub SaveSettingsThenStartupRestoresAChangedValue(ByVal key As String, ByVal formName As String, ByVal box As String)
+        OnUI(Sub()
+                 gAPF = NewAppFolder()
+                 gScannerName = key
+                 LoadScannerForm()
+                 Dim f As Form = CallByName(Forms, formName, CallType.Get)
+                 f.Controls.Find(box, True)(0).Text = "3"
+                 CType(f.Controls.Find("cmdSaveSettings", True)(0), Button).PerformClick()
+                 CloseAllScanners()
+                 Application.DoEvents()
+                 gScannerName = key
+                 LoadScannerForm()
+                 f = CallByName(Forms, formName, CallType.Get)
+                 Assert.Equal("3", f.Controls.Find(box, True)(0).Text)
+                 CloseAllScanners()
+             End Sub)
+    End Sub
+
 End Class
