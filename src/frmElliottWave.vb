@@ -619,7 +619,7 @@ do1:
                                     FoundDownFromUp = True
                                 End If
                             Next
-                            If FoundDownFromUp = True Then FoundIt = False : GoTo DoneLookingUCZoomTPoint3
+                            If FoundDownFromUp = True Then FoundIt = False : GoTo DoneLookingDCZoomTPoint3
 
                             Section = " Failed Downward Wave 5. Has the failed wave 5 gone above wave 4 to confirm the failier. "
                             CloseAtFractal = 0
@@ -635,7 +635,7 @@ do1:
                                     GoTo DoneLookingWave5Failier1
                                 End If
                             Next
-                            FoundIt = False : GoTo DoneLookingUCZoomTPoint3
+                            FoundIt = False : GoTo DoneLookingDCZoomTPoint3
 DoneLookingWave5Failier1:
                             Section = " Failed Downward Wave 5  Check the Close below the 20 bar MA. "
                             FoundDownFromUp = False
@@ -653,7 +653,7 @@ DoneLookingWave5Failier1:
                                     Next
                                 End If
                             Next
-                            If FoundDownFromUp = False Then FoundIt = False : GoTo DoneLookingUCZoomTPoint3
+                            If FoundDownFromUp = False Then FoundIt = False : GoTo DoneLookingDCZoomTPoint3
 
                             Section = " Failed Downward Wave 5    Find the Failed Wave 5 Bar. "
                             ' fi ends at the lowest low from the bar after the wave 4 high to

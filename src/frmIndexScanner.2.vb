@@ -521,9 +521,9 @@ Loop_01:
 
                     DP = " Create the Exponential MA Arrays for the MACD "
                     If radMACDExponential.Checked Then
-                        avgPeriod2 = gBarsRequested - gMACD2 - 1
                         gMACD1 = CInt(Val(txtMACDSet1.Text))
                         gMACD2 = CInt(Val(txtMACDSet2.Text))
+                        avgPeriod2 = gBarsRequested - gMACD2 - 1
                         ' The EMA multiplier is 2 / (n + 1). For n = 12 it is 0.1538.
                         Multiplier = 2 / (1 + gMACD1)
 

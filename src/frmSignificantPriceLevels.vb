@@ -72,10 +72,18 @@ Public Class frmSignificantPriceLevels
 
 
 								Sect = " Handle Text Values. "
+								If IDItem = "txtMaxBarsBack" Then txtMaxBarsBack.Text = Setting
+								If IDItem = "txtBarZ" Then txtBarZ.Text = Setting
+								If IDItem = "txtTouchPerc" Then txtTouchPerc.Text = Setting
 
 								Sect = " Handle Combo Box Values. "
 
 								Sect = " Handle Check Box Values. "
+								If IDItem = "chkShowSLLines" Then chkShowSLLines.CheckState = Val(Setting)
+								If IDItem = "CheckBox1" Then CheckBox1.CheckState = Val(Setting)
+								If IDItem = "CheckBox2" Then CheckBox2.CheckState = Val(Setting)
+								If IDItem = "CheckBox3" Then CheckBox3.CheckState = Val(Setting)
+								If IDItem = "CheckBox4" Then CheckBox4.CheckState = Val(Setting)
 
 								Sect = " Handle Radio Button Values. "
 
@@ -120,10 +128,18 @@ Public Class frmSignificantPriceLevels
 			FileOpen(1, StatusFileName, OpenMode.Output)
 
 			Sect = " Handle Text Values. "
+			PrintLine(1, "txtMaxBarsBack," & txtMaxBarsBack.Text)
+			PrintLine(1, "txtBarZ," & txtBarZ.Text)
+			PrintLine(1, "txtTouchPerc," & txtTouchPerc.Text)
 
 			Sect = " Handle Combo Box Values. "
 
 			Sect = " Handle Check Box Values. "
+			PrintLine(1, "chkShowSLLines," & Trim(Str(chkShowSLLines.CheckState)))
+			PrintLine(1, "CheckBox1," & Trim(Str(CheckBox1.CheckState)))
+			PrintLine(1, "CheckBox2," & Trim(Str(CheckBox2.CheckState)))
+			PrintLine(1, "CheckBox3," & Trim(Str(CheckBox3.CheckState)))
+			PrintLine(1, "CheckBox4," & Trim(Str(CheckBox4.CheckState)))
 
 			Sect = " Handle Radio Button Values. "
 
@@ -873,8 +889,16 @@ L1:
 			ClickSound()
 
 			Sect = " Handle Text Box Values. "
+			txtMaxBarsBack.Text = "2500"
+			txtBarZ.Text = "1"
+			txtTouchPerc.Text = "1.5"
 
 			Sect = " Handle Check Box Values. "
+			chkShowSLLines.CheckState = CheckState.Unchecked
+			CheckBox1.CheckState = CheckState.Unchecked
+			CheckBox2.CheckState = CheckState.Unchecked
+			CheckBox3.CheckState = CheckState.Unchecked
+			CheckBox4.CheckState = CheckState.Unchecked
 
 
 			Sect = " HandleRadio Buttons. "

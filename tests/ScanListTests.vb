@@ -33,6 +33,13 @@ Public Class ScanListTests
     <InlineData("CSVFiles", "frmCSVFiles", "txtBarsBack")>
     <InlineData("DarvasBoxes", "frmDarvasBoxes", "txtBarsBack")>
     <InlineData("DoubleBottom", "frmDoubleBottom", "txtBarsBack")>
+    <InlineData("ElliottWave", "frmElliottWave", "txtLeg1Min")>
+    <InlineData("Fibonacci", "frmFibonacci", "txtTouchPercent")>
+    <InlineData("FlatPriceConsolidation", "frmFlatPriceConsolidation", "txtPercentRange")>
+    <InlineData("FoxWave", "frmFoxWave", "txtLastPivotRetraceMin")>
+    <InlineData("Index-Scanner", "frmIndexScanner", "txtOverValue")>
+    <InlineData("Murrey-Math", "frmMurreyMath", "txtTouchPercent")>
+    <InlineData("Significant-Price-Levels", "frmSignificantPriceLevels", "txtTouchPerc")>
     Public Sub SaveSettingsThenStartupRestoresAChangedValue(ByVal key As String, ByVal formName As String, ByVal box As String)
         OnUI(Sub()
                  gAPF = NewAppFolder()
