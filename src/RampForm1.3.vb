@@ -104,7 +104,7 @@ Partial Public Class RampForm1
             FileCopy(FromFile, ToFile)
 
             MyStep = " Copy the scanner settings to gMyScanName-ScannerSettings.txt "
-            FromFile = gAPF & "\Scanner-Settings\" & gScannerName & "-Scanner-Settings.txt"
+            FromFile = gAPF & "\Scanner-Settings\" & ScannerSettingsFile(gScannerName)
             ' Dir returns an empty string when the file does not exist. A scanner with no settings
             ' or grid file is saved without one, and no error is raised.
             ToFile = Dir(FromFile)
@@ -162,6 +162,22 @@ Partial Public Class RampForm1
         SaveFileDialog1.ShowDialog()
 
     End Sub
+
+    ''' <summary>
+    ''' The settings file that each scanner form writes in gAPF\Scanner-Settings\, by gScannerName.
+    ''' </summary>
+    Private Function ScannerSettingsFile(ByVal ScannerName As String) As String
+        Select Case ScannerName
+            Case "BobCharts" : Return "BobChart-Form-Settings.txt"
+            Case "Candles" : Return "Candle-Settings.txt"
+            Case "CSVFiles" : Return "CSVFiles-Settings.txt"
+            Case "DoubleBottom" : Return "DoubleBottom-Settings.txt"
+            Case "ElliottWave" : Return "Elliott-Wave-Scanner-Settings.txt"
+            Case "FlatPriceConsolidation" : Return "FlatPriceConsolidation-Settings.txt"
+            Case "FoxWave" : Return "Fox-Wave-Scanner-Settings.txt"
+            Case Else : Return ScannerName & ".txt" ' Aroon-Lines, DarvasBoxes, Fibonacci, Index-Scanner, Murrey-Math, ...
+        End Select
+    End Function
 
     Private Sub OpenScanToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OpenScanToolStripMenuItem.Click
         Dim MyPeriod As Integer = 0
@@ -221,7 +237,7 @@ Partial Public Class RampForm1
                 MyStep = " Copy the scanner settings to gMyScanName-Scanner-Settings.txt "
                 FromFile = gAPF & "\Saved-Scans\Data\" & gMyScanName & "-Scanner-Settings.txt"
                 If Dir(FromFile) = "" Then GoTo InitialLoad
-                ToFile = gAPF & "\Scanner-Settings\" & gScannerName & "-Scanner-Settings.txt"
+                ToFile = gAPF & "\Scanner-Settings\" & ScannerSettingsFile(gScannerName)
                 FileCopy(FromFile, ToFile)
 
                 MyStep = " Copy the scanner settings to gMyScanName-Scanner-Grid.txt "

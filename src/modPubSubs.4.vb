@@ -310,7 +310,7 @@ Line777:
                     End If
                 Next
 
-                gBarsRequested = lTemp - gBarsBack
+                gBarsRequested = gBarsRequested - gBarsBack
             End If
 
             If gUseSurgeFilter = 1 Or gUsePVFilters = 1 Then
@@ -374,7 +374,7 @@ Line777:
                         section = " Caculate the surge percent. "
                         ' One bar among the newest gSurgeBars above gSurgePerc is enough to pass,
                         ' e.g. volume 300 against an average of 100 is a 200 percent surge.
-                        nPerChance = ((Vol(lTemp) - fOpen) / fOpen) * 100
+                        nPerChance = ((Vol(lTemp) / 100 - fOpen) / fOpen) * 100
 
                         section = " Check the volume surge percent. "
                         If nPerChance > gSurgePerc Then
