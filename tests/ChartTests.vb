@@ -73,6 +73,7 @@ Public Class ChartTests
         OnUI(Sub()
                  gAPF = NewAppFolder()
                  WriteSymbols(gAPF)
+                 gBobChartSwingSize = 2 : gBobChartBarsBack = 1000 : gBobChartLines = 3   ' as no BobCharts scan has set them
                  Forms.frmPatChart.Show()
                  Forms.frmPatChart.txtBobChartSymbol.Text = "ENG"
                  Forms.frmPatChart.cmdGo.PerformClick()

@@ -94,6 +94,7 @@ Public Class StartTests
                                ' Run Free Trial, then OK on the trial message.
                                Dim splash As String = Xdo("search --sync --onlyvisible --name ""^Ramp9-Lite Release 9015 Server Login$""")
                                Threading.Thread.Sleep(4000)
+                               Xdo("windowraise " & splash)   ' above the windows other tests left open
                                Xdo("mousemove --window " & splash & " 275 64 click 1")
                                Dim box As String = Xdo("search --sync --onlyvisible --name ""^Ramp9Lite$""")
                                Xdo("windowfocus " & box & " key Return")

@@ -58,4 +58,49 @@ Public Class TextDataTests
              End Sub)
     End Sub
 
+    <Fact>
+    Public Sub OptionsBarsBackRollsTheNewestBarsOff()
+        OnUI(Sub()
+                 gAPF = NewAppFolder()
+                 Forms.frmOptions.Show()
+                 Forms.frmOptions.txtBarsBack.Text = "5"
+                 Forms.frmOptions.cmdApply.PerformClick()
+                 gTextFileFirstLine = 1
+                 gTextFilesAscending = "ascending"
+                 LoadFile("BACK", Rows(), ".txt")
+                 gBarsBack = 0
+                 gTextFilesAscending = "descending"
+                 ' Bar 1 is the file's sixth newest bar, and the five newest are gone.
+                 Assert.Equal(35, gBarsRequested)
+                 Assert.Equal(20240204L, Dates(1))
+                 Assert.Equal(20240101L, Dates(35))
+             End Sub)
+    End Sub
+
+    ' Every bar trades 1000 but the newest; bars 3 to 33 average 31000 / 30 = 1033.3, so the
+    ' newest must trade over 1550 to be a 50 percent surge.
+    <Theory>
+    <InlineData(1500, 0)>
+    <InlineData(2000, 40)>
+    Public Sub SurgeFilterKeepsOnlyASymbolWhoseVolumeSurged(ByVal newest As Integer, ByVal bars As Integer)
+        OnUI(Sub()
+                 gAPF = NewAppFolder()
+                 Forms.frmPriceAndVolume.Show()
+                 Forms.frmPriceAndVolume.chkFilters.Checked = False
+                 Forms.frmPriceAndVolume.chkUseVolumeSurgeFilter.Checked = True
+                 Forms.frmPriceAndVolume.txtAverageVolumeBars.Text = "30"
+                 Forms.frmPriceAndVolume.txtVolumeSurgeBars.Text = "1"
+                 Forms.frmPriceAndVolume.txtVolumeSurgePercent.Text = "50"
+                 Forms.frmPriceAndVolume.cmdApply.PerformClick()
+                 Dim r As List(Of String) = Rows().Select(Function(x) Left(x, InStrRev(x, ",")) & "1000").ToList()
+                 r(39) = Left(r(39), InStrRev(r(39), ",")) & newest
+                 gTextFileFirstLine = 1
+                 gTextFilesAscending = "ascending"
+                 LoadFile("SURGE", r, ".txt")
+                 gUseSurgeFilter = 0
+                 gTextFilesAscending = "descending"
+                 Assert.Equal(bars, gBarsRequested)
+             End Sub)
+    End Sub
+
 End Class
