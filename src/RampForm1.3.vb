@@ -88,7 +88,7 @@ Partial Public Class RampForm1
             ' Saved-Scans and end in ".txt". "\Saved-Scans\" is 13 characters, so adding 13 moves
             ' from its leading backslash to the first letter of the name. For example,
             ' "C:\App\Saved-Scans\MyScan.txt" gives "MyScan".
-            MySlash = InStr(1, MyFullName, "\Saved-Scans\")
+            MySlash = InStr(1, Replace(MyFullName, "/", "\"), "\Saved-Scans\") ' The dialog gives "/" on Linux.
             MySlash = MySlash + 13  'To point past Saved-Scans
             MyPeriod = InStr(MySlash, MyFullName, ".txt")
             gMyScanName = Mid(MyFullName, MySlash, MyPeriod - MySlash)

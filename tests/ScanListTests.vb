@@ -58,4 +58,58 @@ Public Class ScanListTests
              End Sub)
     End Sub
 
+    ' Fills the next file dialog the program opens with fileName and presses its Open or Save button.
+    Private Sub AnswerFileDialog(ByVal fileName As String)
+        Dim t As New Timer With {.Interval = 200, .Enabled = True}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.GetType().Name = "DialogForm" Then
+                                       Dim all As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                                       Dim owner As Object = f.GetType().GetField("owner", all).GetValue(f)
+                                       Dim fileDialogType As Type = GetType(FileDialog)
+                                       CType(fileDialogType.GetField("fileNameComboBox", all).GetValue(owner), ComboBox).Text = fileName
+                                       t.Enabled = False
+                                       CType(fileDialogType.GetField("openSaveButton", all).GetValue(owner), Button).PerformClick()
+                                   End If
+                               Next
+                           End Sub
+    End Sub
+
+    <Fact>
+    Public Sub AnOpenedScanReopensItsScannerWithTheSavedSettings()
+        OnUI(Sub()
+                 gAPF = NewAppFolder()
+                 Directory.CreateDirectory(Path.Combine(gAPF, "Saved-Scans/Data"))
+                 gScannerName = "Candles"
+                 LoadScannerForm()
+                 Forms.frmCandles.txtBarsBack.Text = "4"
+                 Forms.frmCandles.cmdSaveSettings.PerformClick()
+                 AnswerFileDialog(Path.Combine(gAPF, "Saved-Scans", "MyScan"))
+                 Forms.RampForm1.SaveScanToolStripMenuItem.PerformClick()
+                 Forms.frmCandles.txtBarsBack.Text = "1"
+                 Forms.frmCandles.cmdSaveSettings.PerformClick()
+                 CloseAllScanners()
+                 Application.DoEvents()
+                 gScannerName = "Fibonacci"
+                 AnswerFileDialog(Path.Combine(gAPF, "Saved-Scans", "MyScan.txt"))
+                 Forms.RampForm1.OpenScanToolStripMenuItem.PerformClick()
+                 Assert.Equal("Candles", gScannerName)
+                 Assert.Equal("4", Forms.frmCandles.txtBarsBack.Text)
+                 CloseAllScanners()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SavedGlobalSettingsAreWhatTheNextStartReads()
+        OnUI(Sub()
+                 gAPF = NewAppFolder()
+                 gDelay = 2.5
+                 Forms.RampForm1.SaveSettingsToolStripMenuItem.PerformClick()
+                 gDelay = 1
+                 LoadGlobalSettings()
+                 Assert.Equal(2.5, gDelay)
+                 gDelay = 1
+             End Sub)
+    End Sub
+
 End Class
