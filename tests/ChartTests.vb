@@ -69,6 +69,31 @@ Public Class ChartTests
     End Sub
 
     <Fact>
+    Public Sub InternetExplorerViewShowsThePageOfTheChartsFound()
+        OnUI(Sub()
+                 gAPF = NewAppFolder()
+                 WriteSymbols(gAPF)
+                 Forms.RampForm1.lstSymbols.Items.Clear()
+                 Forms.RampForm1.lstSymbols.Items.AddRange({"ENG", "NOPE"})
+                 Forms.RampForm1.chkShowWebBrowser.Checked = True
+                 gScannerName = "Candles"
+                 LoadScannerForm()
+                 Forms.frmCandles.chkBullishEngulfing.Checked = True
+                 Forms.frmCandles.cmdStartScan.PerformClick()
+                 Forms.RampForm1.chkShowWebBrowser.Checked = False
+                 Dim page As String = File.ReadAllText(Path.Combine(gAPF, "output/Web-View.html"))
+                 Assert.Contains("<img src='../Chart-Images/ENG", page)
+                 Assert.DoesNotContain("NOPE", page)
+                 Assert.Contains("ENG-Bullish-Engufing", Forms.frmWebPageOutput.WebBrowser1.Document.Body.InnerHtml)
+                 ' Closing the page window stops a scan.
+                 gAbort = False
+                 Forms.frmWebPageOutput.cmdClose.PerformClick()
+                 Assert.True(gAbort)
+                 CloseAllScanners()
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub GoChartsATypedSymbolWithItsSupportAndResistance()
         OnUI(Sub()
                  gAPF = NewAppFolder()

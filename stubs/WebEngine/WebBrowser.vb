@@ -201,13 +201,29 @@ Namespace Mono.WebKit
             If Not Host Is Nothing Then Host.Invalidate()
         End Sub
 
-        ' Draws the page's text plainly on the control.
+        ' Draws the page plainly on the control, in page order: its text, and its images (local files)
+        ' at their own size.
         Private Sub DrawPage(ByVal sender As Object, ByVal e As PaintEventArgs)
-            Dim s As String = Regex.Replace(BodyHtml(), "<(script|style)[^>]*>.*?</\1>", "", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
-            s = Regex.Replace(Regex.Replace(s, "\s+", " "), "<(br|p|/p|div|tr|h\d|li)\b[^>]*>", vbCrLf, RegexOptions.IgnoreCase)
-            s = WebUtility.HtmlDecode(Regex.Replace(s, "<[^>]*>", ""))
+            Dim y As Single = 4
+            Dim s As String
             e.Graphics.Clear(Color.White)
-            e.Graphics.DrawString(s, Host.Font, Brushes.Black, New RectangleF(4, 4, Host.Width - 8, Host.Height - 8))
+            For Each part As String In Regex.Split(BodyHtml(), "(<img[^>]*>)", RegexOptions.IgnoreCase)
+                If Regex.IsMatch(part, "^<img", RegexOptions.IgnoreCase) Then
+                    Try
+                        Using img As Image = Image.FromFile(Replace(New Uri(New Uri(Url), Attr(part, "src")).LocalPath, "\", "/"))
+                            e.Graphics.DrawImage(img, 4, y, img.Width, img.Height)
+                            y = y + img.Height + 4
+                        End Using
+                    Catch ex As System.Exception
+                    End Try
+                Else
+                    s = Regex.Replace(part, "<(script|style)[^>]*>.*?</\1>", "", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+                    s = Regex.Replace(Regex.Replace(s, "\s+", " "), "<(br|p|/p|div|tr|h\d|li)\b[^>]*>", vbCrLf, RegexOptions.IgnoreCase)
+                    s = Trim(WebUtility.HtmlDecode(Regex.Replace(s, "<[^>]*>", "")))
+                    e.Graphics.DrawString(s, Host.Font, Brushes.Black, New RectangleF(4, y, Host.Width - 8, Host.Height))
+                    y = y + e.Graphics.MeasureString(s, Host.Font, Host.Width - 8).Height
+                End If
+            Next
         End Sub
 
     End Class
