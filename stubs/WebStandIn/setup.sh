@@ -18,7 +18,7 @@ if [ "$1" = stop ]; then stop; exit 0; fi
 
 HOSTS=$(cd data && ls -d */ | tr -d / | sort)
 for h in $HOSTS; do
-  grep -qE "^127\.0\.0\.1[[:space:]].*[[:space:]]$h([[:space:]]|$)" /etc/hosts || echo "127.0.0.1 $h" >> /etc/hosts
+  grep -qE "^127\.0\.0\.1[[:space:]]+(.*[[:space:]])?$h([[:space:]]|$)" /etc/hosts || echo "127.0.0.1 $h" >> /etc/hosts
 done
 
 dpkg -s ca-certificates-mono >/dev/null 2>&1 || { apt-get update -q && apt-get install -y -q ca-certificates-mono; }
