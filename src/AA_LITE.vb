@@ -13,10 +13,9 @@ Public Class AA_LITE
         Try
             Dim oinstallram9Page As String = "http://www.vendorhome.example/Install-Ramp9-Lite.html"
             ClickSound()
-            System.Diagnostics.Process.Start(oinstallram9Page)
+            OpenFolderOrPage(oinstallram9Page)
             WaitMils(1000)
-            ' End after Close exits the whole application; when Process.Start throws, End is
-            ' skipped and the program keeps running.
+            ' End after Close exits the whole application.
             Close()
             End
         Catch ex As Exception

@@ -28,13 +28,13 @@ Partial Public Class RampForm1
     End Sub
 
     Private Sub GoToOutputFolderToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GoToOutputFolderToolStripMenuItem.Click
-        ' Passing a folder path to Process.Start opens it in the Windows shell.
-        Process.Start(gOutputFolder)
+        ' OpenFolderOrPage opens the folder in the desktop's file manager.
+        OpenFolderOrPage(gOutputFolder)
 
     End Sub
 
     Private Sub GoToApplicationFolderToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GoToApplicationFolderToolStripMenuItem.Click
-        Process.Start(gAPF)
+        OpenFolderOrPage(gAPF)
 
     End Sub
 
@@ -279,7 +279,7 @@ InitialLoad:
     End Sub
 
     Private Sub GoToTheSymbolListsFolderToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GoToTheSymbolListsFolderToolStripMenuItem.Click
-        Process.Start(gAPF & "\Symbol-Lists")
+        OpenFolderOrPage(gAPF & "\Symbol-Lists")
 
     End Sub
 
@@ -305,9 +305,8 @@ InitialLoad:
         Try
             MyFullName = "http://www.help-site.example/help-files-for-Ramp9/DataSourceHelp.html"
             ClickSound()
-            ' Process.Start opens the address in the default browser. If no browser can be
-            ' started, the error is caught below.
-            System.Diagnostics.Process.Start(MyFullName)
+            ' OpenFolderOrPage opens the address in the default browser.
+            OpenFolderOrPage(MyFullName)
         Catch exc As Exception
             gE = "Error in sub " & MyRoutine & vbCrLf & "Section = " & MyStep & vbCrLf & "Error = " & exc.ToString
             If gD = 1 Then MsgBox(gE)
@@ -321,7 +320,7 @@ InitialLoad:
         Try
             MyFullName = "http://www.help-site.example/help-files-for-Ramp9/SelectSymbolsHelp.html"
             ClickSound()
-            System.Diagnostics.Process.Start(MyFullName)
+            OpenFolderOrPage(MyFullName)
         Catch exc As Exception
             gE = "Error in sub " & MyRoutine & vbCrLf & "Section = " & MyStep & vbCrLf & "Error = " & exc.ToString
             If gD = 1 Then MsgBox(gE)

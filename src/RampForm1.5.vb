@@ -383,7 +383,7 @@ Partial Public Class RampForm1
             Call ClickSound()
 
             Dim target As String = "http://www.gallanix.example/ramp-tc2000-tcNet-metastock-newsletter.htm"
-            System.Diagnostics.Process.Start(target)
+            OpenFolderOrPage(target)
 
         Catch ex As Exception
             gE = "Error in sub " & gMod & vbCrLf & "Section = " & gSection & vbCrLf & "Error = " & ex.ToString

@@ -61,7 +61,7 @@ Public Class frmAbout
             Dim url As String = "http://www.gallanix.example"
 
             ' Opens the URL in the default browser. Any failure is handled by the Catch below.
-            System.Diagnostics.Process.Start(url)
+            OpenFolderOrPage(url)
 
 
         Catch ex As Exception

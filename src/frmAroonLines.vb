@@ -224,7 +224,7 @@ Public Class frmAroonLines
             ' Click sound.
             ClickSound()
             ' Call browser.
-            System.Diagnostics.Process.Start(sUrl)
+            OpenFolderOrPage(sUrl)
 
         Catch excpt As Exception
             gE = "Error in sub " & cThisSub & vbCrLf & "Section = " & Section & vbCrLf & "Error = " & excpt.ToString

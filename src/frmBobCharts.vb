@@ -783,7 +783,7 @@ NextRecord:
         Try
             Dim helpURL As String = "http://www.ramphelp.example/help-files-for-Ramp9/BobCharts.htm"
             ClickSound()
-            Process.Start(helpURL)
+            OpenFolderOrPage(helpURL)
         Catch ex As Exception
             gE = "Error in sub " & ProcName & vbCrLf & "Section = " & Section & vbCrLf & "Error = " & ex.ToString
             If gD = 1 Then MsgBox(gE)

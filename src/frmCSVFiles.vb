@@ -26,7 +26,7 @@ Public Class frmCSVFiles
         Try
             Dim strFile As String = "http://www.gallanix.example/help-files-for-Ramp9/CSVFiles-Help.html"
             ClickSound()
-            Process.Start(strFile)
+            OpenFolderOrPage(strFile)
 
         Catch ex As Exception
             main.gE = "Error in sub " & strF & vbCrLf & "Section = " & gE & vbCrLf & "Error = " & ex.ToString
@@ -571,6 +571,6 @@ SkipIt:
         FileClose(1)
     End Sub
     Private Sub cmdOpenOutputFolder_Click(sender As System.Object, e As System.EventArgs) Handles cmdOpenOutputFolder.Click
-        Process.Start(main.gOutputFolder)
+        OpenFolderOrPage(main.gOutputFolder)
     End Sub
 End Class

@@ -51,7 +51,7 @@ Public Class frmCandles
         Try
             Dim HelpUrl As String = "http://www.gallanix.example/help-files-for-Ramp9/Candlestick-Scanner-Help.html"
             ClickSound()
-            Process.Start(HelpUrl)
+            OpenFolderOrPage(HelpUrl)
         Catch ex As Exception
             gE = "Error in sub " + gSubName + vbCrLf + "Section = " + gSection + vbCrLf + "Error = " + ex.ToString
             If gD = 1 Then MsgBox(gE)

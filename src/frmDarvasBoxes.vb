@@ -54,9 +54,9 @@ Public Class frmDarvasBoxes
             Url = "http://www.rampsupport.example/help-files-for-Ramp9/Darvas-Box-Scanner-Help.html"
 
             Call ClickSound()
-            ' Process.Start with a web address opens it in the default browser; a failure is
+            ' OpenFolderOrPage with a web address opens it in the default browser; a failure is
             ' caught and reported below.
-            System.Diagnostics.Process.Start(Url)
+            OpenFolderOrPage(Url)
 
         Catch ex As Exception
             gE = "Error in sub " & cSub & vbNewLine &

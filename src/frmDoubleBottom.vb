@@ -64,7 +64,7 @@ Public Class frmDoubleBottom
 
             Call ClickSound()
 
-            System.Diagnostics.Process.Start(hyperlink)
+            OpenFolderOrPage(hyperlink)
 
         Catch ex As Exception
             gE = "Error in sub " & PROCEDURE & vbCrLf &

@@ -47,7 +47,7 @@ Public Class frmElliottWave
     End Sub
 
     ''' <summary>
-    ''' Process.Start with a web address opens it in the default browser.
+    ''' OpenFolderOrPage with a web address opens it in the default browser.
     ''' </summary>
     Private Sub cmdHelp_Click(sender As Object, e As EventArgs) Handles cmdHelp.Click
         Dim Section As String
@@ -57,7 +57,7 @@ Public Class frmElliottWave
 
             Dim webAddress As String = "http://help.example/help-files-for-Ramp9/Elliott-Wave-Scanner-Help.html"
             ClickSound()
-            Process.Start(webAddress)
+            OpenFolderOrPage(webAddress)
 
         Catch ex As Exception
             gE = "Error in sub " & ThisSub & vbCrLf & "Section = " & Section & vbCrLf & "Error = " & ex.ToString

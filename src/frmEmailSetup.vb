@@ -117,8 +117,8 @@ Public Class frmEmailSetup
         Try
             Dim myLink = "http://www.help-site.example/help-files-for-Ramp9/Email-Setup-Instructions.html"
             ClickSound()
-            ' On .NET Framework, Process.Start with a URL opens it in the default browser.
-            System.Diagnostics.Process.Start(myLink)
+            ' OpenFolderOrPage with a URL opens it in the default browser.
+            OpenFolderOrPage(myLink)
         Catch myErr As Exception
             gE = "Error in sub " & myProc & vbCrLf &
           "Section = " & myPart1 & vbCrLf &

@@ -1522,7 +1522,7 @@ LastStatement:
         Try
             Dim myWebSiteName = "http://www.scanner-help.example/help-files-for-Ramp9/Fibonacci-Retracement-Scanner.html"
             ClickSound()
-            Process.Start(myWebSiteName)
+            OpenFolderOrPage(myWebSiteName)
         Catch ex As Exception
             gE = "Error in sub " + MyName & vbCrLf & "Section = " & mySection & vbCrLf & "Error = " & ex.ToString
             If gD = 1 Then MsgBox(gE)

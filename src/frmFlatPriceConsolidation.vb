@@ -789,7 +789,7 @@ get_next_symbol:
             sUrl = "http://www.help.example/help-files-for-Ramp9/Price-Consolidation-Breakout-Scanner.html"
             ClickSound()
             ' Opens the help page in the default browser.
-            System.Diagnostics.Process.Start(sUrl)
+            OpenFolderOrPage(sUrl)
 
         Catch ex As Exception
             gE = "Error in sub " & sMod & vbCrLf & "Section = " & sSection & vbCrLf & "Error = " & ex.ToString

@@ -56,7 +56,7 @@ Partial Public Class frmFoxWave
             ClickSound()
             ' Starting a URL opens it through the shell in the default browser. A failure, such as
             ' no browser being available, lands in the Catch below.
-            System.Diagnostics.Process.Start(HelpUrl)
+            OpenFolderOrPage(HelpUrl)
 
         Catch ex As Exception
             gE = "Error in sub " & sSubName & vbCrLf & _

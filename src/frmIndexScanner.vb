@@ -47,9 +47,9 @@ Partial Public Class frmIndexScanner
 
             ClickSound()
 
-            ' A URL passed to Process.Start opens in the default browser. Any failure ends in the
+            ' A URL passed to OpenFolderOrPage opens in the default browser. Any failure ends in the
             ' Catch below.
-            System.Diagnostics.Process.Start(myHelpPage)
+            OpenFolderOrPage(myHelpPage)
 
         Catch ex As Exception
             gE = "Error in sub " & mySourceCodeName &

@@ -17,9 +17,8 @@ Public Class frmInstall
         Try
             ClickSound()
             Dim oinstallram8Page As String = "http://www.productsite.example/install-R9-Lite/Install-Ramp-8.html"
-            ' End exits the whole application once the browser launch returns; a failed launch
-            ' skips it and leaves this form open.
-            System.Diagnostics.Process.Start(oinstallram8Page)
+            ' End exits the whole application once the browser launch returns.
+            OpenFolderOrPage(oinstallram8Page)
             End
         Catch ex As Exception
             gE = "Error in sub " & cMe & vbCrLf & "Section = " & cWhere & vbCrLf & "Error = " & ex.ToString
@@ -34,9 +33,8 @@ Public Class frmInstall
         Try
             ClickSound()
             Dim oinstallram9Page As String = "http://www.productsite.example/install-R9-Lite/Install-Ramp-9.html"
-            ' As in the Ramp 8 handler, End exits the application only when Process.Start
-            ' succeeds.
-            System.Diagnostics.Process.Start(oinstallram9Page)
+            ' As in the Ramp 8 handler, End exits the application once the page is handed on.
+            OpenFolderOrPage(oinstallram9Page)
 
             End
         Catch ex As Exception

@@ -1110,7 +1110,7 @@ NextSymbol:
             Dim webAddress As String = "http://www.help-site.example/help-files-for-Ramp9/Murrey-Math-Lines-Scanner.html"
             ClickSound()
             ' Opens the page in the default browser; a failure goes to the Catch.
-            Process.Start(webAddress)
+            OpenFolderOrPage(webAddress)
         Catch ex As Exception
             gE = "Error in sub " & lProc & vbCrLf _
                         & "Section = " & lSect & vbCrLf _

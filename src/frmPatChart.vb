@@ -480,7 +480,7 @@ Label222:
 
             WebAddress = "http://renvoto.com/videos/MACD-Scan-Tools/MACD-Scan-Tools.htm"
             modPubSubs.ClickSound() ' Play a clicking sound.
-            Process.Start(WebAddress)
+            OpenFolderOrPage(WebAddress)
 
         Catch ex As Exception
             gE = "Error in sub " + ThisSubName + vbCrLf + "Section = " + Section + vbCrLf + "Error = " + ex.ToString
@@ -1875,12 +1875,12 @@ Label1234:
             Chart1.DrawToBitmap(bitMap1, Chart1.DisplayRectangle)
 
             Section = " Save the image as a jpeg file. "
-            bitMap1.Save(main.gAPF + "\Print-Image.jpeg", System.Drawing.Imaging.ImageFormat.Jpeg)
+            bitMap1.Save(Replace(main.gAPF + "\Print-Image.jpeg", "\", IO.Path.DirectorySeparatorChar), System.Drawing.Imaging.ImageFormat.Jpeg)
 
             Section = " Send the image to the printer. "
             Dim PrintGraphics As Graphics = e.Graphics
             ' Using releases the file lock on Print-Image.jpeg so the next print can overwrite it.
-            Using PrintImage As Image = Image.FromFile(main.gAPF + "\Print-Image.jpeg")
+            Using PrintImage As Image = Image.FromFile(Replace(main.gAPF + "\Print-Image.jpeg", "\", IO.Path.DirectorySeparatorChar))
                 PrintGraphics.DrawImage(PrintImage, 5, 5)
             End Using
 
@@ -2043,7 +2043,7 @@ Label1234:
         Try
             modPubSubs.ClickSound() ' Play a clicking sound.
             WebAddress = gWebSite
-            Process.Start(WebAddress)
+            OpenFolderOrPage(WebAddress)
 
         Catch ex As Exception
             gE = "Error in sub " + ThisSubName + vbCrLf + "Section = " + Section + vbCrLf + "Error = " + ex.ToString

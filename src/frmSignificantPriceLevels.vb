@@ -921,7 +921,7 @@ L1:
 		Try
 			Dim URL As String = "http://www.help-site.example/help-files-for-Ramp9/Significant-Price-Levels-Scanner.html" ' HELP PAGE HERE.
 			ClickSound()
-			Process.Start(URL)
+			OpenFolderOrPage(URL)
 
 		Catch ex As Exception
 			gE = "Error in sub " & Sub_Name & vbCrLf & "Section = " & Sect & vbCrLf & "Error = " & ex.ToString

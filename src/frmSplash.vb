@@ -671,7 +671,7 @@ ZBronze:    ' user failed to login with silver.  They must want to run bronze.
         lfile = Dir(myFile, FileAttribute.Normal)
 
         If lfile <> "" Then
-            Process.Start(gAPF & "\Login-Check.html")
+            OpenFolderOrPage(gAPF & "\Login-Check.html")
         Else
             MsgBox("File " & gAPF & "\Login-Check.html was not found.")
         End If

@@ -672,7 +672,7 @@ GetOut:
         BrowseSymbolFolder = gAPF & "\Symbol-Lists"
         ExplorerNote.Arguments = BrowseSymbolFolder
 
-        System.Diagnostics.Process.Start(ExplorerNote)
+        OpenFolderOrPage(BrowseSymbolFolder)
 
 
     End Sub

@@ -130,7 +130,7 @@ LastStatement:
             ObjectName = " Navigate to a web page. "
             Dim L As String = "http://www.partner.example/Pattern-Registration.htm"
             ClickSound()
-            System.Diagnostics.Process.Start(L)
+            OpenFolderOrPage(L)
 
         Catch ex As Exception
             gE = "Error in sub " & ProcName & vbCrLf & "Section = " & ObjectName & vbCrLf & "Error = " & ex.ToString()

@@ -394,6 +394,24 @@ Partial Module modPubSubs
         End If
 
     End Sub
+    Public Sub OpenFolderOrPage(ByVal Place As String)
+        ' Opens a folder or web page as Process.Start does on Windows. Under Mono (Linux)
+        ' Process.Start of a folder or web page throws, so the desktop's xdg-open opens it there.
+
+        Dim Line As String = "OpenFolderOrPage"
+        Dim Section As String = " Open " & Place
+        Try
+            If IO.Path.DirectorySeparatorChar = "\" Then
+                Process.Start(Place)
+            Else
+                Process.Start("xdg-open", """" & Replace(Place, "\", "/") & """")
+            End If
+        Catch ex As Exception
+            gE = "Error in sub " & Line & vbCrLf & "Section = " & Section & vbCrLf & "Error = " & ex.ToString
+            If gD = 1 Then MsgBox(gE)
+        End Try
+
+    End Sub
     Public Function GetTimeFrame(ByVal Symbol As Object) As String
 
         Dim Line As String = "GetTimeFrame"
