@@ -827,6 +827,7 @@ GetOut:
             List1.Items.Remove(List1.SelectedItem)
 
             X_1 = " Update the list with the new name. "
+            List1.Items.Remove(TempSymbolX1)
             List1.Items.Add(TempSymbolX1)
             ' List1 is sorted, so the new name has to be found again. TempNewName holds the index
             ' as text and is converted back when assigned to SelectedIndex.
