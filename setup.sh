@@ -1,6 +1,6 @@
 #!/usr/bin/env bash
 # Installs what the program needs here (Debian packages), builds it and starts the web stand-in
-# server (stubs/WebStandIn) and the PDF printer (stubs/Printer). Used by test.sh and start.sh.
+# server (stubs/WebStandIn) the PDF printer (stubs/Printer) and the mail server (stubs/SMTP). Used by test.sh and start.sh.
 set -e
 cd "$(dirname "$0")"
 need=""
@@ -14,3 +14,4 @@ fi
 dotnet build -nologo -v q "${1:-src/Ramp9Lite.vbproj}"
 bash stubs/WebStandIn/setup.sh
 bash stubs/Printer/setup.sh
+bash stubs/SMTP/setup.sh

@@ -1,0 +1,102 @@
+' E-mail settings and alerts, delivered to the SMTP stand-in (stubs/SMTP/setup.sh) on localhost.
+Public Class EmailTests
+
+    ' The messages the SMTP stand-in has stored for an address.
+    Private Function MailTo(ByVal address As String) As String()
+        Return Directory.GetFiles(RepoPath("stubs/SMTP/run/mail/new")).Select(Function(f) File.ReadAllText(f)).Where(Function(m) m.Contains(address)).ToArray()
+    End Function
+
+    ' Turns e-mail off again for the tests that chart after this one.
+    Private Sub EmailOff()
+        gSendEmailAlerts = False
+        gFromEmailAddress = "" : gToEmailAddress1 = "" : gToEmailAddress2 = "" : gEmailServer = ""
+        gEMailServerUserName = "" : gEMailServerPassword = "" : gEmailSubject = "" : gEmailMessage = ""
+    End Sub
+
+    <Fact>
+    Public Sub SavedSettingsComeBackAtStartAndTheTestMessageIsDelivered()
+        Dim sendTo As String = "t" & Guid.NewGuid().ToString("N") & "@ramp.example"
+        Dim days As Integer = gDaysPerBar   ' the start reads it from the days-per-bar box
+        OnUI(Sub()
+                 Try
+                     gAPF = NewAppFolder()
+                     DismissMessageBoxes()
+                     DialogsSeen.Clear()
+                     Forms.RampForm1.EmailSettingsToolStripMenuItem.PerformClick()
+                     Dim f As frmEmailSetup = Forms.frmEmailSetup
+                     f.txtSendFrom.Text = "alerts@ramp.example"
+                     f.txtSendTo.Text = sendTo
+                     f.txtMailServerName.Text = "localhost"
+                     f.txtMailServerUserName.Text = "me"
+                     f.cmdSendTestMessage.PerformClick()
+                     Assert.True(PumpUntil(Function() DialogsSeen.Contains("Test Message Sent"), 10), String.Join("|", DialogsSeen))
+                     Dim m() As String = MailTo(sendTo)
+                     Assert.Single(m)
+                     Assert.Contains("Subject: Test Message from Ramp", m(0))
+                     Assert.Contains("From: alerts@ramp.example", m(0))
+                     f.cmdClose.PerformClick()
+
+                     ' File > Save Global Settings, then a start reads them back and the form shows them.
+                     Forms.RampForm1.SaveSettingsToolStripMenuItem.PerformClick()
+                     EmailOff()
+                     LoadGlobalSettings()
+                     Forms.RampForm1.EmailSettingsToolStripMenuItem.PerformClick()
+                     f = Forms.frmEmailSetup
+                     Assert.Equal({"alerts@ramp.example", sendTo, "localhost", "me"},
+                                  {f.txtSendFrom.Text, f.txtSendTo.Text, f.txtMailServerName.Text, f.txtMailServerUserName.Text})
+                     f.Close()
+                 Finally
+                     EmailOff()
+                     gDaysPerBar = days
+                 End Try
+             End Sub)
+    End Sub
+
+    ' 80 daily bars, newest first, wobbling around 100; bar 1 engulfs bar 2: the Candles scan charts ENG.
+    Private Sub WriteEngulfing(ByVal folder As String)
+        Dim r As New List(Of String)
+        For i As Integer = 1 To 80
+            Dim cl As Single = 100 + (i Mod 7) * 0.5! : Dim o As Single = cl - 0.25!
+            If i = 2 Then o = 101 : cl = 100.5!
+            If i = 1 Then o = 99.5! : cl = 103
+            r.Add(Format(New Date(2024, 6, 1).AddDays(-i), "yyyyMMdd") & "," & o & "," & Math.Max(o, cl) + 0.5! & "," & Math.Min(o, cl) - 0.5! & "," & cl & "," & (5000 + i))
+        Next
+        File.WriteAllLines(Path.Combine(folder, "ENG.txt"), r)
+        gDataSource = "Files" : gTextDataFolder = folder : gDataFolder = folder & "\none"
+        gTextFileFirstLine = 1 : gTextFilesAscending = "descending"
+    End Sub
+
+    <Fact>
+    Public Sub AScanMailsEachChartImageOnce()
+        Dim sendTo As String = "a" & Guid.NewGuid().ToString("N") & "@ramp.example"
+        OnUI(Sub()
+                 Try
+                     gAPF = NewAppFolder()
+                     WriteEngulfing(gAPF)
+                     gSendEmailAlerts = True
+                     gFromEmailAddress = "alerts@ramp.example" : gToEmailAddress1 = sendTo : gEmailServer = "localhost"
+                     Forms.RampForm1.lstSymbols.Items.Clear()
+                     Forms.RampForm1.lstSymbols.Items.Add("ENG")
+                     gScannerName = "Candles"
+                     LoadScannerForm()
+                     Forms.frmCandles.chkBullishEngulfing.Checked = True
+                     Forms.frmCandles.cmdStartScan.PerformClick()
+                     Dim m() As String = MailTo(sendTo)
+                     Assert.Single(m)
+                     ' The attachment is the chart's JPEG.
+                     Dim image As String = Directory.GetFiles(Path.Combine(gAPF, "Chart-Images"), "ENG*.jpeg").Single()
+                     Dim attached As String = m(0).Split({"filename=""" & Path.GetFileName(image) & """"}, StringSplitOptions.None)(1)
+                     Assert.Equal(File.ReadAllBytes(image), Convert.FromBase64String(attached.Substring(0, attached.IndexOf("-"))))
+                     ' The same chart plotted again is not sent again.
+                     Forms.frmCandles.cmdStartScan.PerformClick()
+                     Assert.Equal({"ENG"}, Forms.frmPatChart.lstSymbols.Items.Cast(Of String).ToArray())
+                     Assert.Single(MailTo(sendTo))
+                     Assert.Single(File.ReadAllLines(Path.Combine(gAPF, "ImageIDs.txt")))
+                     CloseAllScanners()
+                 Finally
+                     EmailOff()
+                 End Try
+             End Sub)
+    End Sub
+
+End Class
