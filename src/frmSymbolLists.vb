@@ -664,13 +664,9 @@ GetOut:
         ' Pop up a window and display the symbol lists folder
 
         Dim BrowseSymbolFolder As String = ""
-        ' Explorer is started with the folder path as its argument, which opens that folder in a
-        ' window.
-        Dim ExplorerNote As New ProcessStartInfo("explorer")
 
         ClickSound()
         BrowseSymbolFolder = gAPF & "\Symbol-Lists"
-        ExplorerNote.Arguments = BrowseSymbolFolder
 
         OpenFolderOrPage(BrowseSymbolFolder)
 

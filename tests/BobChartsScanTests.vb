@@ -12,11 +12,7 @@ Public Class BobChartsScanTests
             Next
             File.WriteAllLines(Path.Combine(folder, sym & ".txt"), r)
         Next
-        gDataSource = "Files"
-        gTextDataFolder = folder
-        gDataFolder = folder & "\none"
-        gTextFileFirstLine = 1
-        gTextFilesAscending = "descending"
+        UseTextFolder(folder)
     End Sub
 
     <Fact>

@@ -16,11 +16,7 @@ Public Class CSVFilesScanTests
             Next
             File.WriteAllLines(Path.Combine(folder, sym & ".txt"), r)
         Next
-        gDataSource = "Files"
-        gTextDataFolder = folder
-        gDataFolder = folder & "\none"
-        gTextFileFirstLine = 1
-        gTextFilesAscending = "descending"
+        UseTextFolder(folder)
     End Sub
 
     ' MACD = SMA5 - SMA34 of closes (main.vb: gMACD1 5, gMACD2 34, simple). A line rising d a

@@ -3,32 +3,11 @@ Imports System.Windows.Forms.DataVisualization.Charting
 Public Class ChartTests
 
 
-    ' 80 daily bars, newest first, wobbling around 100; bar 1 of ENG engulfs bar 2.
-    Private Sub WriteSymbols(ByVal folder As String)
-        For Each sym As String In {"ENG", "NOPE"}
-            Dim r As New List(Of String)
-            For i As Integer = 1 To 80
-                Dim d As String = Format(New Date(2024, 6, 1).AddDays(-i), "yyyyMMdd")
-                Dim cl As Single = 100 + (i Mod 7) * 0.5!
-                Dim o As Single = cl - 0.25!
-                If i = 2 Then o = 101 : cl = 100.5!
-                If i = 1 And sym = "ENG" Then o = 99.5! : cl = 103
-                r.Add(d & "," & o & "," & Math.Max(o, cl) + 0.5! & "," & Math.Min(o, cl) - 0.5! & "," & cl & "," & (5000 + i))
-            Next
-            File.WriteAllLines(Path.Combine(folder, sym & ".txt"), r)
-        Next
-        gDataSource = "Files"
-        gTextDataFolder = folder
-        gDataFolder = folder & "\none"
-        gTextFileFirstLine = 1
-        gTextFilesAscending = "descending"
-    End Sub
-
     <Fact>
     Public Sub CandlesScanFindsChartsAndSavesTheEngulfingSymbol()
         OnUI(Sub()
                  gAPF = NewAppFolder()
-                 WriteSymbols(gAPF)
+                 WriteEngulfingSymbols(gAPF)
                  Forms.RampForm1.lstSymbols.Items.Clear()
                  Forms.RampForm1.lstSymbols.Items.AddRange({"ENG", "NOPE"})
                  gScannerName = "Candles"
@@ -51,7 +30,7 @@ Public Class ChartTests
     Public Sub AnEmptySymbolListFindsNothing()
         OnUI(Sub()
                  gAPF = NewAppFolder()
-                 WriteSymbols(gAPF)
+                 WriteEngulfingSymbols(gAPF)
                  Forms.RampForm1.lstSymbols.Items.Clear()
                  Forms.RampForm1.lstSymbols.Items.Add("ENG")
                  gScannerName = "Candles"
@@ -72,7 +51,7 @@ Public Class ChartTests
     Public Sub InternetExplorerViewShowsThePageOfTheChartsFound()
         OnUI(Sub()
                  gAPF = NewAppFolder()
-                 WriteSymbols(gAPF)
+                 WriteEngulfingSymbols(gAPF)
                  Forms.RampForm1.lstSymbols.Items.Clear()
                  Forms.RampForm1.lstSymbols.Items.AddRange({"ENG", "NOPE"})
                  Forms.RampForm1.chkShowWebBrowser.Checked = True
@@ -97,7 +76,7 @@ Public Class ChartTests
     Public Sub GoChartsATypedSymbolWithItsSupportAndResistance()
         OnUI(Sub()
                  gAPF = NewAppFolder()
-                 WriteSymbols(gAPF)
+                 WriteEngulfingSymbols(gAPF)
                  gBobChartSwingSize = 2 : gBobChartBarsBack = 1000 : gBobChartLines = 3   ' as no BobCharts scan has set them
                  Forms.frmPatChart.Show()
                  Forms.frmPatChart.txtBobChartSymbol.Text = "ENG"
@@ -118,7 +97,7 @@ Public Class ChartTests
     Public Sub MouseReadoutShowsTheDateAndPriceUnderThePointer()
         OnUI(Sub()
                  gAPF = NewAppFolder()
-                 WriteSymbols(gAPF)
+                 WriteEngulfingSymbols(gAPF)
                  gScannerName = "Candles"   ' MakeChart as the Candles scan calls it
                  gSymbol = "ENG"
                  LoadHistDataArrays()

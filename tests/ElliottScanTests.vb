@@ -24,11 +24,7 @@ Public Class ElliottScanTests
             Next
             File.WriteAllLines(Path.Combine(gAPF, s & ".txt"), r)
         Next
-        gDataSource = "Files"
-        gTextDataFolder = gAPF
-        gDataFolder = gAPF & "\none"
-        gTextFileFirstLine = 1
-        gTextFilesAscending = "descending"
+        UseTextFolder(gAPF)
         Forms.RampForm1.lstSymbols.Items.Clear()
         Forms.RampForm1.lstSymbols.Items.AddRange({sym, "NOPE"})
         gScannerName = "ElliottWave"

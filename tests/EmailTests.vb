@@ -52,27 +52,13 @@ Public Class EmailTests
              End Sub)
     End Sub
 
-    ' 80 daily bars, newest first, wobbling around 100; bar 1 engulfs bar 2: the Candles scan charts ENG.
-    Private Sub WriteEngulfing(ByVal folder As String)
-        Dim r As New List(Of String)
-        For i As Integer = 1 To 80
-            Dim cl As Single = 100 + (i Mod 7) * 0.5! : Dim o As Single = cl - 0.25!
-            If i = 2 Then o = 101 : cl = 100.5!
-            If i = 1 Then o = 99.5! : cl = 103
-            r.Add(Format(New Date(2024, 6, 1).AddDays(-i), "yyyyMMdd") & "," & o & "," & Math.Max(o, cl) + 0.5! & "," & Math.Min(o, cl) - 0.5! & "," & cl & "," & (5000 + i))
-        Next
-        File.WriteAllLines(Path.Combine(folder, "ENG.txt"), r)
-        gDataSource = "Files" : gTextDataFolder = folder : gDataFolder = folder & "\none"
-        gTextFileFirstLine = 1 : gTextFilesAscending = "descending"
-    End Sub
-
     <Fact>
     Public Sub AScanMailsEachChartImageOnce()
         Dim sendTo As String = "a" & Guid.NewGuid().ToString("N") & "@ramp.example"
         OnUI(Sub()
                  Try
                      gAPF = NewAppFolder()
-                     WriteEngulfing(gAPF)
+                     WriteEngulfingSymbols(gAPF)
                      gSendEmailAlerts = True
                      gFromEmailAddress = "alerts@ramp.example" : gToEmailAddress1 = sendTo : gEmailServer = "localhost"
                      Forms.RampForm1.lstSymbols.Items.Clear()

@@ -87,17 +87,7 @@ Public Class MainWindowJobTests
         OnUI(Sub()
                  Dim level As String = gLevel, runNumber As Long = gRunNumber
                  gAPF = NewAppFolder()
-                 ' ENG: 80 daily bars, newest first, wobbling around 100; bar 1 engulfs bar 2.
-                 Dim r As New List(Of String)
-                 For i As Integer = 1 To 80
-                     Dim o As Single = 99.75! + (i Mod 7) * 0.5!, cl As Single = o + 0.25!
-                     If i = 2 Then o = 101 : cl = 100.5!
-                     If i = 1 Then o = 99.5! : cl = 103
-                     r.Add(Format(New Date(2024, 6, 1).AddDays(-i), "yyyyMMdd") & "," & o & "," & Math.Max(o, cl) + 0.5! & "," & Math.Min(o, cl) - 0.5! & "," & cl & ",5000")
-                 Next
-                 File.WriteAllLines(Path.Combine(gAPF, "ENG.txt"), r)
-                 gDataSource = "Files" : gTextDataFolder = gAPF : gDataFolder = gAPF & "\none"
-                 gTextFileFirstLine = 1 : gTextFilesAscending = "descending"
+                 WriteEngulfingSymbols(gAPF)
                  Forms.RampForm1.lstSymbols.Items.Clear()
                  Forms.RampForm1.lstSymbols.Items.Add("ENG")
                  DismissMessageBoxes()

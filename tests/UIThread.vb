@@ -93,6 +93,32 @@ Public Module UIThread
         End Try
     End Sub
 
+    ' The text price files in folder are the data source, one bar a line, newest first.
+    Public Sub UseTextFolder(ByVal folder As String)
+        gDataSource = "Files"
+        gTextDataFolder = folder
+        gDataFolder = folder & "\none"
+        gTextFileFirstLine = 1
+        gTextFilesAscending = "descending"
+    End Sub
+
+    ' ENG and NOPE: 80 daily bars, newest first, wobbling around 100; bar 1 of ENG engulfs bar 2.
+    Public Sub WriteEngulfingSymbols(ByVal folder As String)
+        For Each sym As String In {"ENG", "NOPE"}
+            Dim r As New List(Of String)
+            For i As Integer = 1 To 80
+                Dim d As String = Format(New Date(2024, 6, 1).AddDays(-i), "yyyyMMdd")
+                Dim cl As Single = 100 + (i Mod 7) * 0.5!
+                Dim o As Single = cl - 0.25!
+                If i = 2 Then o = 101 : cl = 100.5!
+                If i = 1 And sym = "ENG" Then o = 99.5! : cl = 103
+                r.Add(d & "," & o & "," & Math.Max(o, cl) + 0.5! & "," & Math.Min(o, cl) - 0.5! & "," & cl & "," & (5000 + i))
+            Next
+            File.WriteAllLines(Path.Combine(folder, sym & ".txt"), r)
+        Next
+        UseTextFolder(folder)
+    End Sub
+
     ' A fresh application data folder with the folders the splash and the scanners would make.
     Public Function NewAppFolder() As String
         Dim f As String = Path.Combine(Path.GetTempPath(), "r9test-" & Guid.NewGuid().ToString("N"))
