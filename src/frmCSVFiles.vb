@@ -371,6 +371,8 @@ Public Class frmCSVFiles
                 Next i
 
                 gE = " Get the Max and Min MACD Values. "
+                ' A Bars back value below 50 becomes 100, as in the spike loop below.
+                If Val(txtBarsBack.Text) < 50 Then txtBarsBack.Text = "100"
                 ' These sentinel values assume every MACD value lies between -30000 and 30000.
                 MacdHi = -30000
                 MacdLo = 30000

@@ -358,11 +358,13 @@ Partial Class frmIndexScanner
         '
         'radStochastics
         '
+        Me.radStochastics.Checked = True
         Me.radStochastics.Font = New System.Drawing.Font("Verdana", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.radStochastics.Location = New System.Drawing.Point(6, 21)
         Me.radStochastics.Name = "radStochastics"
         Me.radStochastics.Size = New System.Drawing.Size(118, 25)
         Me.radStochastics.TabIndex = 73
+        Me.radStochastics.TabStop = True
         Me.radStochastics.Text = "Stochastics"
         Me.radStochastics.UseVisualStyleBackColor = True
         '

@@ -1133,9 +1133,10 @@ labelskipdatfile1:
             Section = " Add the top chart standard indicators like MPT and MAs not from scanners. "
             ' AddMPTLine writes a new TopChartLine file each time it runs. A list click sets
             ' gfSymbolManuallySelected so a replot reuses the MPT file already written and does
-            ' not stack another copy. The call must come before the top line loop below so its
-            ' file is read in the same pass.
-            If gfSymbolManuallySelected = False Then
+            ' not stack another copy. MPT is computed from the loaded prices, which are gSymbol's,
+            ' so a redraw of another symbol reuses its own file too. The call must come before
+            ' the top line loop below so its file is read in the same pass.
+            If gfSymbolManuallySelected = False And gSymbolToPlot = gSymbol Then
                 If gShowMPT = True Then AddMPTLine()
             End If
 
@@ -1845,12 +1846,15 @@ Label1234:
 
         Try
             modPubSubs.ClickSound() ' Play a clicking sound.
-            ' Unchecking stops the timer at once; checking only sets gCrosshairs, and the timer
-            ' then starts on the next mouse move inside the chart.
+            ' Unchecking stops the timer and hides the crosshairs at once; checking only sets
+            ' gCrosshairs, and the timer then starts on the next mouse move inside the chart.
             If ShowCrosshairsToolStripMenuItem.Checked Then
                 gCrosshairs = 1
             Else
                 TimerCrosshair.Enabled = False
+                lblCrossHor.Visible = False
+                lblCrossVert.Visible = False
+                Me.Cursor = Cursors.Default
                 gCrosshairs = 0
             End If
 

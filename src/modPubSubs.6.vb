@@ -514,7 +514,7 @@ Partial Module modPubSubs
         Dim FileFound As String = ""
         Dim email As New Net.Mail.MailMessage
         Dim client As New Net.Mail.SmtpClient
-        Dim sendfrom As New Mail.MailAddress(gFromEmailAddress)
+        Dim sendfrom As Mail.MailAddress
         Dim mailAttached As Mail.Attachment
         Dim vbCrLf As String = Chr(13) & Chr(10)
 
@@ -545,6 +545,7 @@ Partial Module modPubSubs
                 MsgBox("No 'from' email address assigned")
                 Exit Sub
             End If
+            sendfrom = New Mail.MailAddress(gFromEmailAddress)
             email.From = sendfrom
 
 

@@ -163,7 +163,8 @@ Partial Module modPubSubs
                     s = LineInput(1)
                 Next
                 n = 0
-                While Not EOF(1)
+                ' The price arrays hold 2500 bars, so only the newest 2500 are read.
+                While Not EOF(1) And n < 2500
                     s = LineInput(1)
                     ' A comma is appended so that the last field ends with a comma like the
                     ' others.

@@ -49,4 +49,26 @@ Public Class CSVFilesScanTests
              End Sub)
     End Sub
 
+    ' A Bars back box left empty counts as 100 from the first symbol on.
+    <Fact>
+    Public Sub AnEmptyBarsBackGivesTheFirstSymbolTheMacdIndexOf100()
+        OnUI(Sub()
+                 gAPF = NewAppFolder()
+                 WriteSymbols(gAPF)
+                 Forms.RampForm1.lstSymbols.Items.Clear()
+                 Forms.RampForm1.lstSymbols.Items.AddRange({"HIT", "SPK"})
+                 gScannerName = "CSVFiles"
+                 LoadScannerForm()
+                 Dim mi As String = Path.Combine(gAPF, "output/MI-MACD-Index.csv")
+                 Forms.frmCSVFiles.txtBarsBack.Text = "100"
+                 Forms.frmCSVFiles.cmdStartScan.PerformClick()
+                 Dim with100() As String = File.ReadAllLines(mi)
+                 Forms.frmCSVFiles.txtBarsBack.Text = ""
+                 Forms.frmCSVFiles.cmdStartScan.PerformClick()
+                 Assert.Equal(with100, File.ReadAllLines(mi))
+                 Assert.Equal("100", Forms.frmCSVFiles.txtBarsBack.Text)
+                 CloseAllScanners()
+             End Sub)
+    End Sub
+
 End Class

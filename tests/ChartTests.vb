@@ -88,6 +88,36 @@ Public Class ChartTests
              End Sub)
     End Sub
 
+    <Fact>
+    Public Sub ARedrawOfAnotherSymbolKeepsItsOwnMptLine()
+        OnUI(Sub()
+                 Try
+                     gAPF = NewAppFolder()
+                     WriteEngulfingSymbols(gAPF)
+                     ' BIG is ENG at ten times the price, and it is loaded last.
+                     File.WriteAllLines(Path.Combine(gAPF, "BIG.txt"), File.ReadAllLines(Path.Combine(gAPF, "ENG.txt")).Select(
+                         Function(s) String.Join(",", s.Split(","c).Select(Function(v, n) If(n >= 1 And n <= 4, CStr(Val(v) * 10), v)))))
+                     gShowMPT = True
+                     Forms.RampForm1.lstSymbols.Items.Clear()
+                     Forms.RampForm1.lstSymbols.Items.AddRange({"ENG", "BIG"})
+                     gScannerName = "Candles"
+                     LoadScannerForm()
+                     Forms.frmCandles.chkBullishEngulfing.Checked = True
+                     Forms.frmCandles.cmdStartScan.PerformClick()
+                     Assert.Equal({"ENG", "BIG"}, Forms.frmPatChart.lstSymbols.Items.Cast(Of String).ToArray())
+                     Dim mpt As Func(Of String()) = Function() Directory.GetFiles(Path.Combine(gAPF, "tempdatap"), "ENG-TopChartLine-*.txt").Where(Function(p) File.ReadLines(p).First() = "MPT").ToArray()
+                     Dim found() As String = mpt()
+                     Assert.Single(found)
+                     Forms.frmPatChart.lstSymbols.SelectedIndex = 0
+                     Forms.frmPatChart.ResetDefaultColorsToolStripMenuItem.PerformClick()
+                     Assert.Equal(found, mpt())
+                     CloseAllScanners()
+                 Finally
+                     gShowMPT = False
+                 End Try
+             End Sub)
+    End Sub
+
     ' The pixel whose axis value is nearest to v.
     Private Function PixelAt(ByVal a As Axis, ByVal v As Double, ByVal size As Integer) As Integer
         Return Enumerable.Range(0, size).OrderBy(Function(p) Math.Abs(a.PixelPositionToValue(p) - v)).First()
@@ -110,6 +140,16 @@ Public Class ChartTests
                  Dim readout() As String = Split(Forms.frmPatChart.lblXY.Text, "  ")
                  Assert.Equal(DateMDYString(20240531), readout(0))
                  Assert.Equal(103.0, Val(readout(1)), 0)
+
+                 ' Show Crosshairs: the lines follow the pointer, and unchecking takes them away.
+                 Dim f As frmPatChart = Forms.frmPatChart
+                 f.ShowCrosshairsToolStripMenuItem.PerformClick()
+                 GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(chart, {New MouseEventArgs(MouseButtons.None, 0, x, y, 0)})
+                 Assert.True(PumpUntil(Function() f.lblCrossHor.Visible And f.lblCrossVert.Visible, 5))
+                 f.ShowCrosshairsToolStripMenuItem.PerformClick()
+                 Assert.Equal(0, gCrosshairs)
+                 Assert.False(f.lblCrossHor.Visible Or f.lblCrossVert.Visible)
+                 Assert.Equal(Cursors.Default, f.Cursor)
                  Forms.frmPatChart.Close()
              End Sub)
     End Sub

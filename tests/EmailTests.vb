@@ -53,6 +53,29 @@ Public Class EmailTests
     End Sub
 
     <Fact>
+    Public Sub AnEmptyFromAddressIsReportedAndNothingIsSent()
+        Dim sendTo As String = "f" & Guid.NewGuid().ToString("N") & "@ramp.example"
+        OnUI(Sub()
+                 Try
+                     gAPF = NewAppFolder()
+                     DismissMessageBoxes()
+                     DialogsSeen.Clear()
+                     Forms.RampForm1.EmailSettingsToolStripMenuItem.PerformClick()
+                     Dim f As frmEmailSetup = Forms.frmEmailSetup
+                     f.txtSendFrom.Text = ""
+                     f.txtSendTo.Text = sendTo
+                     f.txtMailServerName.Text = "localhost"
+                     f.cmdSendTestMessage.PerformClick()
+                     Assert.True(PumpUntil(Function() DialogsSeen.Contains("No 'from' email address assigned"), 10), String.Join("|", DialogsSeen))
+                     Assert.Empty(MailTo(sendTo))
+                     f.Close()
+                 Finally
+                     EmailOff()
+                 End Try
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub AScanMailsEachChartImageOnce()
         Dim sendTo As String = "a" & Guid.NewGuid().ToString("N") & "@ramp.example"
         OnUI(Sub()

@@ -64,4 +64,21 @@ Public Class IndexScannerScanTests
              End Sub)
     End Sub
 
+    ' With no saved settings the form starts on Stochastics, as Default Settings has it.
+    <Fact>
+    Public Sub AFreshIndexScanUsesStochastics()
+        OnUI(Sub()
+                 gAPF = NewAppFolder()
+                 WriteSymbols(gAPF)
+                 Forms.RampForm1.lstSymbols.Items.Clear()
+                 Forms.RampForm1.lstSymbols.Items.AddRange({"UNDER", "NOPE"})
+                 gScannerName = "Index-Scanner"
+                 LoadScannerForm()
+                 Forms.frmIndexScanner.cmdStartIndexScan.PerformClick()
+                 Assert.Equal({"UNDER"}, Forms.frmPatChart.lstSymbols.Items.Cast(Of String).ToArray())
+                 Assert.Contains("Stochastics Under 20 on Bar 1", File.ReadAllText(Path.Combine(gAPF, "tempdatap/UNDER.dat")))
+                 CloseAllScanners()
+             End Sub)
+    End Sub
+
 End Class

@@ -41,6 +41,22 @@ Public Class TextDataTests
     End Sub
 
     <Fact>
+    Public Sub DescendingFileOverThe2500BarArraysKeepsItsNewest2500()
+        OnUI(Sub()
+                 Dim r As New List(Of String)
+                 For i As Integer = 0 To 2500
+                     r.Add(Format(New Date(2024, 1, 1).AddDays(-i), "yyyyMMdd") & ",100,102,98," & (101 + i Mod 5) & ",1000")
+                 Next
+                 gTextFileFirstLine = 1
+                 gTextFilesAscending = "descending"
+                 LoadFile("LONG", r, ".txt")
+                 Assert.Equal(2500, gBarsRequested)
+                 Assert.Equal(20240101L, Dates(1))
+                 Assert.Equal(CLng(Format(New Date(2024, 1, 1).AddDays(-2499), "yyyyMMdd")), Dates(2500))
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub AscendingFileWithAHeaderLineIsTurnedNewestFirst()
         OnUI(Sub()
                  Dim r As List(Of String) = Rows()
