@@ -1875,16 +1875,17 @@ Label1234:
         Try
 
             Section = " Define the image bitmap. "
+            Dim PrintImageFile As String = Replace(main.gAPF + "\Print-Image.jpeg", "\", IO.Path.DirectorySeparatorChar)
             Dim bitMap1 As New Bitmap(Chart1.Width, Chart1.Height)
             Chart1.DrawToBitmap(bitMap1, Chart1.DisplayRectangle)
 
             Section = " Save the image as a jpeg file. "
-            bitMap1.Save(Replace(main.gAPF + "\Print-Image.jpeg", "\", IO.Path.DirectorySeparatorChar), System.Drawing.Imaging.ImageFormat.Jpeg)
+            bitMap1.Save(PrintImageFile, System.Drawing.Imaging.ImageFormat.Jpeg)
 
             Section = " Send the image to the printer. "
             Dim PrintGraphics As Graphics = e.Graphics
             ' Using releases the file lock on Print-Image.jpeg so the next print can overwrite it.
-            Using PrintImage As Image = Image.FromFile(Replace(main.gAPF + "\Print-Image.jpeg", "\", IO.Path.DirectorySeparatorChar))
+            Using PrintImage As Image = Image.FromFile(PrintImageFile)
                 PrintGraphics.DrawImage(PrintImage, 5, 5)
             End Using
 
