@@ -25,10 +25,7 @@ Public Class AroonScanTests
         OnUI(Sub()
                  gAPF = NewAppFolder()
                  WriteSymbols(gAPF)
-                 Forms.RampForm1.lstSymbols.Items.Clear()
-                 Forms.RampForm1.lstSymbols.Items.AddRange({"UP", "NOPE"})
-                 gScannerName = "Aroon-Lines"
-                 LoadScannerForm()
+                 LoadScannerWithSymbols("Aroon-Lines", "UP", "NOPE")
                  Forms.frmAroonLines.cmdDefaultSettings.PerformClick() ' 25 bars, 1 bar back, green up through red
                  Forms.frmAroonLines.cmdStartScan.PerformClick()
 

@@ -20,10 +20,7 @@ Public Class BobChartsScanTests
         OnUI(Sub()
                  gAPF = NewAppFolder()
                  WriteSymbols(gAPF)
-                 Forms.RampForm1.lstSymbols.Items.Clear()
-                 Forms.RampForm1.lstSymbols.Items.AddRange({"SR", "TOP"})
-                 gScannerName = "BobCharts"
-                 LoadScannerForm()
+                 LoadScannerWithSymbols("BobCharts", "SR", "TOP")
                  ' Show only closes at most 2% above the closest support.
                  Forms.frmBobCharts.txt_max_dist_from_Support.Text = "2"
                  Forms.frmBobCharts.cmdStartBobChartScan.PerformClick()

@@ -31,10 +31,7 @@ Public Class CSVFilesScanTests
         OnUI(Sub()
                  gAPF = NewAppFolder()
                  WriteSymbols(gAPF)
-                 Forms.RampForm1.lstSymbols.Items.Clear()
-                 Forms.RampForm1.lstSymbols.Items.AddRange({"HIT", "SPK"})
-                 gScannerName = "CSVFiles"
-                 LoadScannerForm()
+                 LoadScannerWithSymbols("CSVFiles", "HIT", "SPK")
                  Forms.frmCSVFiles.cmdStartScan.PerformClick()
 
                  Assert.Equal({"HIT"}, Forms.frmPatChart.lstSymbols.Items.Cast(Of String).ToArray())
@@ -55,10 +52,7 @@ Public Class CSVFilesScanTests
         OnUI(Sub()
                  gAPF = NewAppFolder()
                  WriteSymbols(gAPF)
-                 Forms.RampForm1.lstSymbols.Items.Clear()
-                 Forms.RampForm1.lstSymbols.Items.AddRange({"HIT", "SPK"})
-                 gScannerName = "CSVFiles"
-                 LoadScannerForm()
+                 LoadScannerWithSymbols("CSVFiles", "HIT", "SPK")
                  Dim mi As String = Path.Combine(gAPF, "output/MI-MACD-Index.csv")
                  Forms.frmCSVFiles.txtBarsBack.Text = "100"
                  Forms.frmCSVFiles.cmdStartScan.PerformClick()

@@ -8,10 +8,7 @@ Public Class ChartTests
         OnUI(Sub()
                  gAPF = NewAppFolder()
                  WriteEngulfingSymbols(gAPF)
-                 Forms.RampForm1.lstSymbols.Items.Clear()
-                 Forms.RampForm1.lstSymbols.Items.AddRange({"ENG", "NOPE"})
-                 gScannerName = "Candles"
-                 LoadScannerForm()
+                 LoadScannerWithSymbols("Candles", "ENG", "NOPE")
                  Forms.frmCandles.chkBullishEngulfing.Checked = True
                  Forms.frmCandles.cmdStartScan.PerformClick()
 
@@ -31,10 +28,7 @@ Public Class ChartTests
         OnUI(Sub()
                  gAPF = NewAppFolder()
                  WriteEngulfingSymbols(gAPF)
-                 Forms.RampForm1.lstSymbols.Items.Clear()
-                 Forms.RampForm1.lstSymbols.Items.Add("ENG")
-                 gScannerName = "Candles"
-                 LoadScannerForm()
+                 LoadScannerWithSymbols("Candles", "ENG")
                  Forms.frmCandles.chkBullishEngulfing.Checked = True
                  Forms.frmCandles.cmdStartScan.PerformClick()
                  Assert.Equal(1, Forms.RampForm1.lstSymbolsFound.Items.Count)
@@ -52,11 +46,8 @@ Public Class ChartTests
         OnUI(Sub()
                  gAPF = NewAppFolder()
                  WriteEngulfingSymbols(gAPF)
-                 Forms.RampForm1.lstSymbols.Items.Clear()
-                 Forms.RampForm1.lstSymbols.Items.AddRange({"ENG", "NOPE"})
                  Forms.RampForm1.chkShowWebBrowser.Checked = True
-                 gScannerName = "Candles"
-                 LoadScannerForm()
+                 LoadScannerWithSymbols("Candles", "ENG", "NOPE")
                  Forms.frmCandles.chkBullishEngulfing.Checked = True
                  Forms.frmCandles.cmdStartScan.PerformClick()
                  Forms.RampForm1.chkShowWebBrowser.Checked = False
@@ -98,10 +89,7 @@ Public Class ChartTests
                      File.WriteAllLines(Path.Combine(gAPF, "BIG.txt"), File.ReadAllLines(Path.Combine(gAPF, "ENG.txt")).Select(
                          Function(s) String.Join(",", s.Split(","c).Select(Function(v, n) If(n >= 1 And n <= 4, CStr(Val(v) * 10), v)))))
                      gShowMPT = True
-                     Forms.RampForm1.lstSymbols.Items.Clear()
-                     Forms.RampForm1.lstSymbols.Items.AddRange({"ENG", "BIG"})
-                     gScannerName = "Candles"
-                     LoadScannerForm()
+                     LoadScannerWithSymbols("Candles", "ENG", "BIG")
                      Forms.frmCandles.chkBullishEngulfing.Checked = True
                      Forms.frmCandles.cmdStartScan.PerformClick()
                      Assert.Equal({"ENG", "BIG"}, Forms.frmPatChart.lstSymbols.Items.Cast(Of String).ToArray())

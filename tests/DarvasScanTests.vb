@@ -27,10 +27,7 @@ Public Class DarvasScanTests
         OnUI(Sub()
                  gAPF = NewAppFolder()
                  WriteSymbols(gAPF)
-                 Forms.RampForm1.lstSymbols.Items.Clear()
-                 Forms.RampForm1.lstSymbols.Items.AddRange({"BOX", "NOPE"})
-                 gScannerName = "DarvasBoxes"
-                 LoadScannerForm()
+                 LoadScannerWithSymbols("DarvasBoxes", "BOX", "NOPE")
                  gCSVReport = True
                  Forms.frmDarvasBoxes.cmdStartScan.PerformClick()
                  gCSVReport = False

@@ -34,10 +34,7 @@ Public Class DoubleBottomScanTests
         OnUI(Sub()
                  gAPF = NewAppFolder()
                  WriteSymbols(gAPF)
-                 Forms.RampForm1.lstSymbols.Items.Clear()
-                 Forms.RampForm1.lstSymbols.Items.AddRange({"WBOT", "NOPE"})
-                 gScannerName = "DoubleBottom"
-                 LoadScannerForm()
+                 LoadScannerWithSymbols("DoubleBottom", "WBOT", "NOPE")
                  ' Swing 2, bars back 1 to 3 see the small W (4, 7, 12, 18 / 105 > 98 < 100): right low
                  ' 99 in (96.25, 99.75], but bar 1 breaks 105 below the 21-bar MA of closes (2257 / 21
                  ' = 107.48), so with the MA rule it is no class and its lines are taken back.

@@ -25,10 +25,7 @@ Public Class ElliottScanTests
             File.WriteAllLines(Path.Combine(gAPF, s & ".txt"), r)
         Next
         UseTextFolder(gAPF)
-        Forms.RampForm1.lstSymbols.Items.Clear()
-        Forms.RampForm1.lstSymbols.Items.AddRange({sym, "NOPE"})
-        gScannerName = "ElliottWave"
-        LoadScannerForm()
+        LoadScannerWithSymbols("ElliottWave", sym, "NOPE")
         Forms.frmElliottWave.cmdDefaultSettings.PerformClick()
         If setUp IsNot Nothing Then setUp()
         Forms.frmElliottWave.cmdStartScan.PerformClick()

@@ -13,22 +13,29 @@ Public Class EmailTests
         gEMailServerUserName = "" : gEMailServerPassword = "" : gEmailSubject = "" : gEmailMessage = ""
     End Sub
 
+    ' Email Settings filled in for the mail stand-in on localhost, then Send Test Message; the
+    ' message boxes shown are kept in DialogsSeen.
+    Private Function SendTestMessage(ByVal sendFrom As String, ByVal sendTo As String) As frmEmailSetup
+        gAPF = NewAppFolder()
+        DismissMessageBoxes()
+        DialogsSeen.Clear()
+        Forms.RampForm1.EmailSettingsToolStripMenuItem.PerformClick()
+        Dim f As frmEmailSetup = Forms.frmEmailSetup
+        f.txtSendFrom.Text = sendFrom
+        f.txtSendTo.Text = sendTo
+        f.txtMailServerName.Text = "localhost"
+        f.txtMailServerUserName.Text = "me"
+        f.cmdSendTestMessage.PerformClick()
+        Return f
+    End Function
+
     <Fact>
     Public Sub SavedSettingsComeBackAtStartAndTheTestMessageIsDelivered()
         Dim sendTo As String = "t" & Guid.NewGuid().ToString("N") & "@ramp.example"
         Dim days As Integer = gDaysPerBar   ' the start reads it from the days-per-bar box
         OnUI(Sub()
                  Try
-                     gAPF = NewAppFolder()
-                     DismissMessageBoxes()
-                     DialogsSeen.Clear()
-                     Forms.RampForm1.EmailSettingsToolStripMenuItem.PerformClick()
-                     Dim f As frmEmailSetup = Forms.frmEmailSetup
-                     f.txtSendFrom.Text = "alerts@ramp.example"
-                     f.txtSendTo.Text = sendTo
-                     f.txtMailServerName.Text = "localhost"
-                     f.txtMailServerUserName.Text = "me"
-                     f.cmdSendTestMessage.PerformClick()
+                     Dim f As frmEmailSetup = SendTestMessage("alerts@ramp.example", sendTo)
                      Assert.True(PumpUntil(Function() DialogsSeen.Contains("Test Message Sent"), 10), String.Join("|", DialogsSeen))
                      Dim m() As String = MailTo(sendTo)
                      Assert.Single(m)
@@ -57,15 +64,7 @@ Public Class EmailTests
         Dim sendTo As String = "f" & Guid.NewGuid().ToString("N") & "@ramp.example"
         OnUI(Sub()
                  Try
-                     gAPF = NewAppFolder()
-                     DismissMessageBoxes()
-                     DialogsSeen.Clear()
-                     Forms.RampForm1.EmailSettingsToolStripMenuItem.PerformClick()
-                     Dim f As frmEmailSetup = Forms.frmEmailSetup
-                     f.txtSendFrom.Text = ""
-                     f.txtSendTo.Text = sendTo
-                     f.txtMailServerName.Text = "localhost"
-                     f.cmdSendTestMessage.PerformClick()
+                     Dim f As frmEmailSetup = SendTestMessage("", sendTo)
                      Assert.True(PumpUntil(Function() DialogsSeen.Contains("No 'from' email address assigned"), 10), String.Join("|", DialogsSeen))
                      Assert.Empty(MailTo(sendTo))
                      f.Close()
@@ -84,10 +83,7 @@ Public Class EmailTests
                      WriteEngulfingSymbols(gAPF)
                      gSendEmailAlerts = True
                      gFromEmailAddress = "alerts@ramp.example" : gToEmailAddress1 = sendTo : gEmailServer = "localhost"
-                     Forms.RampForm1.lstSymbols.Items.Clear()
-                     Forms.RampForm1.lstSymbols.Items.Add("ENG")
-                     gScannerName = "Candles"
-                     LoadScannerForm()
+                     LoadScannerWithSymbols("Candles", "ENG")
                      Forms.frmCandles.chkBullishEngulfing.Checked = True
                      Forms.frmCandles.cmdStartScan.PerformClick()
                      Dim m() As String = MailTo(sendTo)

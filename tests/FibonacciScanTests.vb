@@ -21,10 +21,7 @@ Public Class FibonacciScanTests
         OnUI(Sub()
                  gAPF = NewAppFolder()
                  WriteSymbols(gAPF)
-                 Forms.RampForm1.lstSymbols.Items.Clear()
-                 Forms.RampForm1.lstSymbols.Items.AddRange({"FIB", "NOPE"})
-                 gScannerName = "Fibonacci"
-                 LoadScannerForm()
+                 LoadScannerWithSymbols("Fibonacci", "FIB", "NOPE")
                  Forms.frmFibonacci.cmdDefaultSettings.PerformClick() ' rules 1-3: 23.6, 38.2, 50 down, bar anyplace, 2 % touch, bar 1
                  Forms.frmFibonacci.cmdStartScan.PerformClick()
 

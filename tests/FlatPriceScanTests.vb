@@ -26,10 +26,7 @@ Public Class FlatPriceScanTests
         OnUI(Sub()
                  gAPF = NewAppFolder()
                  WriteSymbols(gAPF)
-                 Forms.RampForm1.lstSymbols.Items.Clear()
-                 Forms.RampForm1.lstSymbols.Items.AddRange({"FLAT", "NOPE"})
-                 gScannerName = "FlatPriceConsolidation"
-                 LoadScannerForm()
+                 LoadScannerWithSymbols("FlatPriceConsolidation", "FLAT", "NOPE")
                  Forms.frmFlatPriceConsolidation.cmdDefaultSettings.PerformClick() ' 30 bars, 5 %, 1 bar back, inside and both breaks
                  Forms.frmFlatPriceConsolidation.cmdStartScan.PerformClick()
 

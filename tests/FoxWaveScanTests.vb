@@ -23,10 +23,7 @@ Public Class FoxWaveScanTests
         OnUI(Sub()
                  gAPF = NewAppFolder()
                  WriteSymbols(gAPF)
-                 Forms.RampForm1.lstSymbols.Items.Clear()
-                 Forms.RampForm1.lstSymbols.Items.AddRange({"FOX", "NOPE"})
-                 gScannerName = "FoxWave"
-                 LoadScannerForm()
+                 LoadScannerWithSymbols("FoxWave", "FOX", "NOPE")
                  Forms.frmFoxWave.cmdDefaultSettings.PerformClick() ' retrace 50-150 %, 1.0 % from target, swings 2 to 21
                  Forms.frmFoxWave.cmdStartScan.PerformClick()
 

@@ -21,10 +21,7 @@ Public Class IndexScannerScanTests
         OnUI(Sub()
                  gAPF = NewAppFolder()
                  WriteSymbols(gAPF)
-                 Forms.RampForm1.lstSymbols.Items.Clear()
-                 Forms.RampForm1.lstSymbols.Items.AddRange({"UNDER", "NOPE"})
-                 gScannerName = "Index-Scanner"
-                 LoadScannerForm()
+                 LoadScannerWithSymbols("Index-Scanner", "UNDER", "NOPE")
                  Forms.frmIndexScanner.cmdDefaultSettings.PerformClick() ' simple RSI 14, smoothed 4; under 20, over 80; 1 bar back
                  Forms.frmIndexScanner.radRSI.Checked = True
                  Forms.frmIndexScanner.cmdStartIndexScan.PerformClick()
@@ -70,10 +67,7 @@ Public Class IndexScannerScanTests
         OnUI(Sub()
                  gAPF = NewAppFolder()
                  WriteSymbols(gAPF)
-                 Forms.RampForm1.lstSymbols.Items.Clear()
-                 Forms.RampForm1.lstSymbols.Items.AddRange({"UNDER", "NOPE"})
-                 gScannerName = "Index-Scanner"
-                 LoadScannerForm()
+                 LoadScannerWithSymbols("Index-Scanner", "UNDER", "NOPE")
                  Forms.frmIndexScanner.cmdStartIndexScan.PerformClick()
                  Assert.Equal({"UNDER"}, Forms.frmPatChart.lstSymbols.Items.Cast(Of String).ToArray())
                  Assert.Contains("Stochastics Under 20 on Bar 1", File.ReadAllText(Path.Combine(gAPF, "tempdatap/UNDER.dat")))

@@ -9,10 +9,6 @@ Public Class MainWindowJobTests
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b, {EventArgs.Empty})
     End Sub
 
-    Private Function IsOpen(ByVal name As String) As Boolean
-        Return Application.OpenForms.Cast(Of Form).Any(Function(f) f.Name = name)
-    End Function
-
     <Fact>
     Public Sub PutSymbolsFoundFillsTheScanListWithoutTheTimeFrames()
         OnUI(Sub()

@@ -23,10 +23,7 @@ Public Class MurreyScanTests
         OnUI(Sub()
                  gAPF = NewAppFolder()
                  WriteSymbols(gAPF)
-                 Forms.RampForm1.lstSymbols.Items.Clear()
-                 Forms.RampForm1.lstSymbols.Items.AddRange({"TOUCH", "NOPE"})
-                 gScannerName = "Murrey-Math"
-                 LoadScannerForm()
+                 LoadScannerWithSymbols("Murrey-Math", "TOUCH", "NOPE")
                  Forms.frmMurreyMath.cmdDefaultSettings.PerformClick() ' closes touching 0, 4, 8 eighths, 2%
                  Forms.frmMurreyMath.cmdStartScan.PerformClick()
 

@@ -1,12 +1,5 @@
 Public Class ScanListTests
 
-    Private Function IsOpen(ByVal name As String) As Boolean
-        For Each f As Form In Application.OpenForms
-            If f.Name = name Then Return True
-        Next
-        Return False
-    End Function
-
     <Fact>
     Public Sub PickingAScannerOpensItAndCloseAllScannersClosesIt()
         OnUI(Sub()

@@ -20,10 +20,7 @@ Public Class SignificantPriceLevelsScanTests
         OnUI(Sub()
                  gAPF = NewAppFolder()
                  WriteSymbols(gAPF)
-                 Forms.RampForm1.lstSymbols.Items.Clear()
-                 Forms.RampForm1.lstSymbols.Items.AddRange({"LVL", "SHORT"})
-                 gScannerName = "Significant-Price-Levels"
-                 LoadScannerForm() ' defaults: 2500 bars, 1 pass, touch 1.5%, no S/L lines
+                 LoadScannerWithSymbols("Significant-Price-Levels", "LVL", "SHORT") ' defaults: 2500 bars, 1 pass, touch 1.5%, no S/L lines
                  Forms.frmSignificantPriceLevels.cmdStartScan.PerformClick()
 
                  ' SHORT has under 250 bars: skipped. Swing-50 fractals of LVL: up at bars 75 and

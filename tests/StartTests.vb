@@ -1,10 +1,6 @@
 Public Class StartTests
 
 
-    Private Function IsOpen(ByVal name As String) As Boolean
-        Return Application.OpenForms.Cast(Of Form).Any(Function(f) f.Name = name)
-    End Function
-
     <Fact>
     Public Sub FreeTrialStartReachesTheMainWindowWithTheListAndScanner()
         OnUI(Sub()

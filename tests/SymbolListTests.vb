@@ -51,7 +51,7 @@ Public Class SymbolListTests
                  Assert.Equal("There are  3 symbols in this list.", Forms.RampForm1.lblSymbolCount.Text)
                  Assert.Equal({"AAPL_5 MIN", "AAPL_1 DAY", "BRKB_5 MIN", "BRKB_1 DAY", "MSFT_5 MIN", "MSFT_1 DAY"}, File.ReadAllLines(Path.Combine(gAPF, "RTSymbols.txt")))
                  Assert.Equal({"Mine", "AAPL", "BRKB", "MSFT"}, File.ReadAllLines(Path.Combine(gAPF, "DefaultSymbolList.txt")))
-                 Assert.False(Application.OpenForms.Cast(Of Form).Any(Function(f) f.Name = "frmSymbolLists"))
+                 Assert.False(IsOpen("frmSymbolLists"))
                  Forms.RampForm1.chk5Min.Checked = False
                  Forms.RampForm1.chk1Day.Checked = False
              End Sub)

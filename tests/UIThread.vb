@@ -61,6 +61,11 @@ Public Module UIThread
                                     End Sub
     End Sub
 
+    ' Whether a form of that name is open.
+    Public Function IsOpen(ByVal name As String) As Boolean
+        Return Application.OpenForms.Cast(Of Form).Any(Function(f) f.Name = name)
+    End Function
+
     ' The program's default form instances of the calling (UI) thread.
     Friend ReadOnly Property Forms As Global.Ramp9Lite.My.MyProject.MyForms
         Get
@@ -100,6 +105,14 @@ Public Module UIThread
         gDataFolder = folder & "\none"
         gTextFileFirstLine = 1
         gTextFilesAscending = "descending"
+    End Sub
+
+    ' The main window's list holds symbols, and the scanner's form is loaded as Select a Scan does.
+    Public Sub LoadScannerWithSymbols(ByVal scanner As String, ByVal ParamArray symbols() As String)
+        Forms.RampForm1.lstSymbols.Items.Clear()
+        Forms.RampForm1.lstSymbols.Items.AddRange(symbols)
+        gScannerName = scanner
+        LoadScannerForm()
     End Sub
 
     ' ENG and NOPE: 80 daily bars, newest first, wobbling around 100; bar 1 of ENG engulfs bar 2.
