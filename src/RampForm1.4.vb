@@ -413,7 +413,11 @@ Partial Public Class RampForm1
             mhstr = Dir(gSoundFile)
             If mhstr = "" Then
                 mstr = "http://www.vendor-downloads.example/install-R9/download-files/Click.wav"
-                WebCtrl.DownloadFile(mstr, gSoundFile)
+                Try
+                    WebCtrl.DownloadFile(mstr, gSoundFile)
+                Catch
+                    '  Continue loading settings without the sound file.
+                End Try
             End If
 
             msect = " Call LoadGlobalSettings() "
@@ -604,6 +608,7 @@ Partial Public Class RampForm1
                     End If
 
                 Loop
+                FileClose(1)
             End If
 
             Exit Sub
