@@ -122,7 +122,7 @@ SymbolLoop:
 
             ' in sub BobCharts delete SRData.csv file. You may have this file open in Excel. Folder = " & gAPF & "\output\SRData.csv "
             Section = " in sub BobCharts delete SRData.csv file. You may have this file open in Excel. Folder = " & gAPF & "\output\SRData.csv "
-            FileNameAndPath = gAPF & "\SRData.csv"
+            FileNameAndPath = gAPF & "\output\SRData.csv"
             If FileSystem.Dir(FileNameAndPath, FileAttribute.Normal) <> "" Then FileSystem.Kill(FileNameAndPath)
 
             'in sub BobCharts Open SRData.csv file. You may have this file open in Excel. Folder = " & gAPF & "\output\SRData.csv "
@@ -142,6 +142,7 @@ SymbolLoop:
         Catch ex As Exception
             gE = "Error in sub " & ProcName & vbCrLf & "Section = " & Section & vbCrLf & "Error = " & ex.ToString
             If gD = 1 Then MsgBox(gE)
+            Exit Sub
         End Try
 
         ' Handle a single symbol. 
@@ -207,7 +208,7 @@ SymbolLoop:
 
                 ' Skip Symbol if less than 50 bars were returned. 
                 Section = " Skip Symbol if less than 50 bars were returned. "
-                If gBarsRequested < 30 Then
+                If gBarsRequested < 50 Then
                     FileNameAndPath = gSymbol & ",Less than 50 bars,"
                     GoTo SkipToNextSymbol
                 End If
@@ -697,7 +698,7 @@ NextRecord:
 
             ' Handle Text Box Values. 
             Section = " Handle Text Box Values. "
-            FileNameAndPath = "txtStartDay," & Trim(Str(txtStartDay.Text))
+            FileNameAndPath = "txtStartDay," & Trim(Str(Val(txtStartDay.Text)))
 
             FileSystem.PrintLine(1, FileNameAndPath)
             gBobChartBarsBack = Val(txtStartDay.Text)
