@@ -296,6 +296,8 @@ Public Class frmCSVFiles
                 ' means Max Spike is never below zero and Max Drop is never above zero.
                 lgMaxSpike = 0
                 lgMinSpike = 0
+                lgMaxSpikeNdx = 0
+                lgMinSpikeNdx = 0
 
                 gE = " List of Required Global Values for data call. "
                 '   'main.gSymbolIndex
