@@ -166,9 +166,9 @@ Public Class frmCandles
             PrintLine(1, gOutput)
             gOutput = "chkShowSLLines," + Trim(Str(chkShowSLLines.CheckState))
             PrintLine(1, gOutput)
-            gOutput = "txtNRxBars," + Trim(Str(txtNRxBars.Text))
+            gOutput = "txtNRxBars," + Trim(Str(Val(txtNRxBars.Text)))
             PrintLine(1, gOutput)
-            gOutput = "txtBarsBack," + Trim(Str(txtBarsBack.Text))
+            gOutput = "txtBarsBack," + Trim(Str(Val(txtBarsBack.Text)))
             PrintLine(1, gOutput)
             FileClose(1)
         Catch ex As Exception
@@ -271,6 +271,7 @@ Top:
 
         Try
             For SymbolIdx = 1 To gSymbolCount
+                Try
                 gSymbol = gSymbolArray(SymbolIdx)
                 gSymbol = gSymbolArray(SymbolIdx)
                 RampForm1.ProgressBar1.Minimum = 0
@@ -777,7 +778,7 @@ NextBearRetest:
                             GoTo EndOfBarsBack
                         End If
                     End If
-                    If chkNRx.Checked = True Then
+                    If chkNRx.Checked = True And gBarsBack + Val(txtNRxBars.Text) <= UBound(C) Then
                         gUserAnere = "Sam Porter"
                         gSection = " NRx without Breakout Logic. "
                         ' Fewer than two bars would leave nothing to compare, so the box is raised
@@ -953,6 +954,10 @@ EndOfBarsBack:
                 frmPatChart.lstSymbols.Items.Add(gSymbol)
                 gFoundCtr = gFoundCtr + 1
                 MakeChart()
+                Catch ex As Exception
+                    gE = "Error in sub " + gSubName + vbCrLf + "Section = " + gSection + vbCrLf + "Error = " + ex.ToString
+                    If gD = 1 Then MsgBox(gE)
+                End Try
 BottomB:
                 ' The finish text is set only on the last symbol, and only when something was
                 ' found.
@@ -964,6 +969,8 @@ BottomB:
         End Try
         gSection = " Loop "
         ' This check sits outside the Try, so loop mode restarts even after an error in the pass.
+        Application.DoEvents()
+        If gAbort = True Then Exit Sub
         If RampForm1.chkLoop.Checked Then GoTo Top
 
     End Sub
