@@ -551,6 +551,7 @@ QuickLoadRestartPoint:
                      "Section = " & cSection & vbNewLine &
                      "Error = " & ex.ToString
                 If gD = 1 Then MsgBox(gE)
+                GoTo Skip
             End Try  'This program line ends and resets all error traping
 
 CheckDarvasBullishBoxes:
@@ -1390,7 +1391,7 @@ SkipBearishBoxes:
                 If radClose.Checked = True Then
                     ' In this section we set the H() and L() arrays back to the saved values.
 
-                    If UBound(C) > 1000 Then iVolumesBars = 1000 Else iVolumesBars = UBound(C)
+                    iVolumesBars = gBarsRequested
                     For ZZ = 1 To iVolumesBars
 
                         H(ZZ) = HoldDates(ZZ)
