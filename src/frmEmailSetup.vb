@@ -14,17 +14,18 @@ Public Class frmEmailSetup
             ' second time here.
             cmdSaveSettings.PerformClick()
 
+            gE = "0"
             SendMessage()
 
-            ' Shown only when SendMessage returns without throwing.
-            MsgBox("Test Message Sent")
+            ' SendMessage keeps a failed send's error in gE and does not throw, so gE tells the
+            ' two outcomes apart.
+            If gE = "0" Then MsgBox("Test Message Sent") Else MsgBox("Test Message Failed")
 
         Catch myErr As Exception
             gE = "Error in sub " & myProc & vbCrLf &
           "Section = " & myPart1 & vbCrLf &
           "Error = " & myErr.ToString
-            ' The error text is always kept in gE but shown only when gD = 1. Otherwise a failed
-            ' send gives no visible sign.
+            ' The error text is always kept in gE but shown only when gD = 1.
             If gD = 1 Then MsgBox(gE)
         End Try
 
