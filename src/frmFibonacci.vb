@@ -201,28 +201,28 @@ Public Class frmFibonacci
             PrintLine(1, myData)
 
             ' Trim removes the leading space Str puts before a non-negative number.
-            myData = "txtLevel1," & Trim(Str(txtLevel1.Text))
+            myData = "txtLevel1," & Trim(Str(Val(txtLevel1.Text)))
             PrintLine(1, myData)
 
-            myData = "txtLevel2," & Trim(Str(txtLevel2.Text))
+            myData = "txtLevel2," & Trim(Str(Val(txtLevel2.Text)))
             PrintLine(1, myData)
 
-            myData = "txtLevel3," & Trim(Str(txtLevel3.Text))
+            myData = "txtLevel3," & Trim(Str(Val(txtLevel3.Text)))
             PrintLine(1, myData)
 
-            myData = "txtLevel4," & Trim(Str(txtLevel4.Text))
+            myData = "txtLevel4," & Trim(Str(Val(txtLevel4.Text)))
             PrintLine(1, myData)
 
-            myData = "txtLevel5," & Trim(Str(txtLevel5.Text))
+            myData = "txtLevel5," & Trim(Str(Val(txtLevel5.Text)))
             PrintLine(1, myData)
 
-            myData = "txtLevel6," & Trim(Str(txtLevel6.Text))
+            myData = "txtLevel6," & Trim(Str(Val(txtLevel6.Text)))
             PrintLine(1, myData)
 
-            myData = "txtLevel7," & Trim(Str(txtLevel7.Text))
+            myData = "txtLevel7," & Trim(Str(Val(txtLevel7.Text)))
             PrintLine(1, myData)
 
-            myData = "txtLevel8," & Trim(Str(txtLevel8.Text))
+            myData = "txtLevel8," & Trim(Str(Val(txtLevel8.Text)))
             PrintLine(1, myData)
 
             mySection = " Handle Combo Box Values. "
@@ -450,6 +450,7 @@ LoopToStart:
 
         Try
             mySection = " Clear frmPatChart.lstSymbols "
+            mySymbolsFoundCounter = 0
             frmPatChart.lstSymbols.Items.Clear()
 
             mySection = " Check to see if a symbol exist "
@@ -555,12 +556,10 @@ LoopToStart:
                 ' back but you must allow at least 200 bars to view a pattern if
                 ' one exist.
 
-                If myTotalBarsInAnalysis > UBound(C) Then myTotalBarsInAnalysis = UBound(C)
-
                 ' Window sizes step down from the total by 50 to no less than 200. For example,
                 ' 2500 gives 2500, 2450, ... 200. A total below 200 runs no window at all, so the
                 ' symbol gets no chart.
-                For myNumToAnalyiseLoopValue = myTotalBarsInAnalysis To 200 Step -50
+                For myNumToAnalyiseLoopValue = Math.Min(myTotalBarsInAnalysis, UBound(C)) To 200 Step -50
 
                     mySection = " Bars Back Loop "
 
@@ -758,10 +757,10 @@ LoopToStart:
 
                                 myTestDate = DateAdd("d", -myLoop, myPivotDate)
 
-                                myMsgFile = myTestDate.ToString("ddd")
+                                myMsgFile = myTestDate.ToString("ddd", Globalization.CultureInfo.InvariantCulture)
 
-                                ' This match relies on ToString("ddd") giving English abbreviated
-                                ' day names, which depends on the current culture. If no Sunday
+                                ' This match relies on ToString("ddd") giving the invariant
+                                ' culture's English abbreviated day names. If no Sunday
                                 ' falls within 10 days, mySecondSunDay keeps its earlier value,
                                 ' which is Now on the first pass.
                                 If myMsgFile = "Sun" Then
@@ -869,6 +868,7 @@ LoopToStart:
                         If chkShowAllCharts.Checked = True Then
                             myBarsBackLoop = 1
                             myDoPattern = True
+                            myPercentToRetrace = ""
 
                             mySubHeading = "Fibanacci Levels"
 
