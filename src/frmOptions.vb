@@ -38,7 +38,7 @@ Public Class frmOptions
                 txtImageHeight.Text = "400"
                 MsgBox("The minimum image height is 400")
             End If
-            If Val(txtImageWidth.Text) < 400 Then
+            If Val(txtImageWidth.Text) < 500 Then
                 txtImageWidth.Text = "500"
                 MsgBox("The minimum image width is 500")
             End If
