@@ -39,13 +39,13 @@ Public Class frmSymbolLists
 
             x1 = " Check for no symbol lists found. "
             ' The download runs when no .txt file is found or when gDayZero falls on today or
-            ' later. PerformClick runs the download handler right here, and that handler fills
+            ' later. The download handler is called directly here, and that handler fills
             ' List1 itself; the Clear below keeps entries from appearing twice.
             DaySinceUpdate = DateDiff(DateInterval.Day, gDayZero, Now)
             SymbolListsArrayString = gAPF & "\Symbol-Lists\*.txt"
             ThisFile = Dir$(SymbolListsArrayString)
             If ThisFile = "" Or DaySinceUpdate < 1 Then
-                cmdUpdateStandardSymLists.PerformClick()
+                cmdUpdateStandardSymLists_Click(cmdUpdateStandardSymLists, EventArgs.Empty)
             End If
 
 
@@ -821,6 +821,9 @@ GetOut:
             X_1 = " Delete old name from the list. "
             ' The selection still points at the old name here, since nothing above changed it.
             List1.Items.Remove(List1.SelectedItem)
+            For n_More = List1.Items.Count - 1 To 0 Step -1
+                If UCase(TempSymbolX1) = UCase(List1.Items(n_More)) Then List1.Items.RemoveAt(n_More)
+            Next
 
             X_1 = " Update the list with the new name. "
             List1.Items.Remove(TempSymbolX1)
