@@ -93,6 +93,7 @@ Public Class frmTextData
 
                     FoundGoodEntry = FoundGoodEntry + 1
                 Loop
+                FileClose(1)
             End If
 
             section = " Display the number of fields. "
