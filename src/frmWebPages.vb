@@ -54,6 +54,7 @@ Public Class frmWebPage1
 
             ClickSound()
             RampForm1.WebBrowser1.ScriptErrorsSuppressed = True
+            WebBrowser1.ScriptErrorsSuppressed = True
             WebBrowser1.Navigate(L)
 
             ObjectName = " Wait for the Web Page to Load. "
