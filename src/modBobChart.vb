@@ -164,7 +164,7 @@ Module modBobChart
             Call GetUpFractals()
             Ratio = gUpFractalCount
             VLineKey = " Make Down Fractal Array Request. "
-            gFractalz = 1
+            gFractalz = gBobChartz
             gFractal1RightBarBarsRequired = gBobChartSwingSize
             gSwingSize = gBobChartSwingSize
             gNumFractalsRequred = 359
@@ -1449,8 +1449,8 @@ nextsline:
             PrintLine(1, "subhead, vbGreen," & ChartsThatFailedScan & ", nul, nul, nul, nul,")
             FileClose(1)
             VLineKey = " Reset the H() and L() to saved values for lines drawn on close. "
-            ' Runs only when this block is reached. The GoTo L50 exits above bypass it and leave
-            ' H() and l() holding closes.
+            ' Runs only when this block is reached. The GoTo L50 exits above bypass it, so the
+            ' same reset is repeated after L50.
             If gTrendlinesOnClose = 1 Then
                 For i = 1 To gBarsRequested
                     H(i) = SavedHigh(i)
@@ -1468,6 +1468,12 @@ nextsline:
         FileClose(1)
 L50:
         FileClose(1)
+        If gTrendlinesOnClose = 1 Then
+            For i = 1 To gBarsRequested
+                H(i) = SavedHigh(i)
+                l(i) = SavedLow(i)
+            Next
+        End If
     End Sub
 
 End Module
