@@ -121,7 +121,12 @@ GetUpdate:
             Do Until EOF(10) = True
                 RecCnt = RecCnt + 1
                 ts = LineInput(10)
-                If RecCnt = 2 Then gCompanyName = UCase(Trim(ts))
+                If RecCnt = 2 Then
+                    gCompanyName = UCase(Trim(ts))
+                    If Len(gCompanyName) > 1 Then
+                        If Right(gCompanyName, 1) = "," Then gCompanyName = Left(gCompanyName, Len(gCompanyName) - 1)
+                    End If
+                End If
                 If RecCnt <= 7 Then HeaderLines(RecCnt) = Trim(ts)
                 ' Rows of 20 characters or fewer, such as blank lines, are ignored and do not take
                 ' a bar index.
