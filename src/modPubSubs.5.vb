@@ -626,8 +626,8 @@ NextSearchBar:
             ' Make sure the returned web page is there. 
             section = " Wait for the returned historical data page. "
             pos = 0
-            ' After one 1000 ms wait, readiness is polled at most 30 times at 250 ms. Parsing then
-            ' goes on with whatever the page holds.
+            ' After one 1000 ms wait, readiness is polled at most 30 times at 250 ms. If the page
+            ' is still not complete, gBarsRequested is 0 and nothing is parsed.
             WaitMils(1000)
             Do While frmWebBrowser.WebBrowser1.ReadyState <> WebBrowserReadyState.Complete
                 If pos < 30 Then
@@ -637,6 +637,10 @@ NextSearchBar:
                 End If
                 Exit Do
             Loop
+            If frmWebBrowser.WebBrowser1.ReadyState <> WebBrowserReadyState.Complete Then
+                gBarsRequested = 0
+                GoTo DonePulling
+            End If
 
             ' Extract the text and dump it to the bug print file. 
             section = " Extract the text from the returned page. "
@@ -668,7 +672,7 @@ NextSearchBar:
             section = " Delete all text to the first line of data. "
             ' Data rows start after the "Volume" heading. With no heading, gBarsRequested is 0 and
             ' the existing CSV is not loaded.
-            pos = InStr(c1, csym, "Volume")
+            pos = InStr(Math.Max(c1, 1), csym, "Volume")
 
             If pos > 0 Then
                 sdat = Right(csym, Len(csym) - pos + 1)
@@ -849,8 +853,9 @@ NextSearchBar:
                     rowdate = Left(ltempstr, 8)
                     ' The matching row itself is not copied, because newerdata turns on after the
                     ' print test. Only the lines below it, which are older bars, are appended. If
-                    ' no old row starts with LastRowDate, nothing from the old file is kept.
-                    If rowdate = LastRowDate Then newerdata = True
+                    ' new bars were read and no old row starts with LastRowDate, nothing from the
+                    ' old file is kept. With no new bars, every old row after the name line is kept.
+                    If rowdate = LastRowDate Or (Rec < 1 And pos = 1) Then newerdata = True
                 End While
 
                 FileClose(2)
