@@ -140,9 +140,9 @@ Partial Module modPubSubs
                         pq = InStr(i, binanceData, ",")
                         If pq > 0 Then
                             xOpen = Mid(binanceData, i, pq - i - 1)
-                            ' CSng keeps about seven significant digits, so the ten decimals
+                            ' A Single keeps about seven significant digits, so the ten decimals
                             ' written later carry no extra precision.
-                            O(u) = CSng(xOpen)
+                            O(u) = Single.Parse(xOpen, CultureInfo.InvariantCulture)
                         Else
                             Exit While
                         End If
@@ -151,7 +151,7 @@ Partial Module modPubSubs
                         pq = InStr(i, binanceData, ",")
                         If pq > 0 Then
                             xHigh = Mid(binanceData, i, pq - i - 1)
-                            H(u) = CSng(xHigh)
+                            H(u) = Single.Parse(xHigh, CultureInfo.InvariantCulture)
                         Else
                             Exit While
                         End If
@@ -160,7 +160,7 @@ Partial Module modPubSubs
                         pq = InStr(i, binanceData, ",")
                         If pq > 0 Then
                             xLow = Mid(binanceData, i, pq - i - 1)
-                            L(u) = CSng(xLow)
+                            L(u) = Single.Parse(xLow, CultureInfo.InvariantCulture)
                         Else
                             Exit While
                         End If
@@ -169,7 +169,7 @@ Partial Module modPubSubs
                         pq = InStr(i, binanceData, ",")
                         If pq > 0 Then
                             xClose = Mid(binanceData, i, pq - i - 1)
-                            C(u) = CSng(xClose)
+                            C(u) = Single.Parse(xClose, CultureInfo.InvariantCulture)
                         Else
                             Exit While
                         End If
@@ -180,7 +180,7 @@ Partial Module modPubSubs
                             xVol = Mid(binanceData, i, pq - i - 1)
                             ' Any fields after volume are skipped; the next "[" search starts from
                             ' here.
-                            Vol(u) = CLng(xVol)
+                            Vol(u) = CLng(Val(xVol))
                         Else
                             Exit While
                         End If
@@ -226,10 +226,10 @@ Partial Module modPubSubs
                             ' integer.
                             xLine = CStr(Format(Dates(i), CStr(CDbl("0")))) + ","
                             xLine = xLine + BarTime(i) + ","
-                            xLine = xLine + CStr(Format(O(i), "0.0000000000")) + ","
-                            xLine = xLine + CStr(Format(H(i), "0.0000000000")) + ","
-                            xLine = xLine + CStr(Format(L(i), "0.0000000000")) + ","
-                            xLine = xLine + CStr(Format(C(i), "0.0000000000")) + ","
+                            xLine = xLine + O(i).ToString("0.0000000000", CultureInfo.InvariantCulture) + ","
+                            xLine = xLine + H(i).ToString("0.0000000000", CultureInfo.InvariantCulture) + ","
+                            xLine = xLine + L(i).ToString("0.0000000000", CultureInfo.InvariantCulture) + ","
+                            xLine = xLine + C(i).ToString("0.0000000000", CultureInfo.InvariantCulture) + ","
                             ' The trailing comma is required. The reader finds each field, volume
                             ' included, by the comma after it.
                             xLine = xLine + CStr(Format(Vol(i), "0")) + ","
@@ -350,7 +350,7 @@ Partial Module modPubSubs
                     pq = InStr(i, binanceData, ",")
                     If pq > 0 Then
                         xOpen = Mid(binanceData, i, pq - i - 1)
-                        O(u) = CSng(xOpen)
+                        O(u) = Single.Parse(xOpen, CultureInfo.InvariantCulture)
                     Else
                         Exit While
                     End If
@@ -359,7 +359,7 @@ Partial Module modPubSubs
                     pq = InStr(i, binanceData, ",")
                     If pq > 0 Then
                         xHigh = Mid(binanceData, i, pq - i - 1)
-                        H(u) = CSng(xHigh)
+                        H(u) = Single.Parse(xHigh, CultureInfo.InvariantCulture)
                     Else
                         Exit While
                     End If
@@ -368,7 +368,7 @@ Partial Module modPubSubs
                     pq = InStr(i, binanceData, ",")
                     If pq > 0 Then
                         xLow = Mid(binanceData, i, pq - i - 1)
-                        L(u) = CSng(xLow)
+                        L(u) = Single.Parse(xLow, CultureInfo.InvariantCulture)
                     Else
                         Exit While
                     End If
@@ -377,7 +377,7 @@ Partial Module modPubSubs
                     pq = InStr(i, binanceData, ",")
                     If pq > 0 Then
                         xClose = Mid(binanceData, i, pq - i - 1)
-                        C(u) = CSng(xClose)
+                        C(u) = Single.Parse(xClose, CultureInfo.InvariantCulture)
                     Else
                         Exit While
                     End If
@@ -386,7 +386,7 @@ Partial Module modPubSubs
                     pq = InStr(i, binanceData, ",")
                     If pq > 0 Then
                         xVol = Mid(binanceData, i, pq - i - 1)
-                        Vol(u) = CLng(xVol)
+                        Vol(u) = CLng(Val(xVol))
                     Else
                         Exit While
                     End If
@@ -395,6 +395,7 @@ Partial Module modPubSubs
                 End While
                 onDateFlag = False
                 u = u - 1
+                If u < 1 Then GoTo gReadLargeFile
                 dimS = " Large File. Replace all missing OHL prices with  close prices. "
                 For i = 2 To u
                     If O(i) = 0 Or H(i) = 0 Or L(i) = 0 Then
@@ -418,10 +419,10 @@ Partial Module modPubSubs
                 For i = u To 1 Step -1
                     xLine = CStr(Format(Dates(i), CStr(CDbl("0")))) + ","
                     xLine = xLine + BarTime(i) + ","
-                    xLine = xLine + CStr(Format(O(i), "0.0000000000")) + ","
-                    xLine = xLine + CStr(Format(H(i), "0.0000000000")) + ","
-                    xLine = xLine + CStr(Format(L(i), "0.0000000000")) + ","
-                    xLine = xLine + CStr(Format(C(i), "0.0000000000")) + ","
+                    xLine = xLine + O(i).ToString("0.0000000000", CultureInfo.InvariantCulture) + ","
+                    xLine = xLine + H(i).ToString("0.0000000000", CultureInfo.InvariantCulture) + ","
+                    xLine = xLine + L(i).ToString("0.0000000000", CultureInfo.InvariantCulture) + ","
+                    xLine = xLine + C(i).ToString("0.0000000000", CultureInfo.InvariantCulture) + ","
                     xLine = xLine + CStr(Format(Vol(i), "0")) + ","
                     PrintLine(1, xLine)
                 Next
