@@ -58,9 +58,14 @@ Public Class StartTests
     End Function
 
     Private Function Xdo(ByVal args As String) As String
-        Dim p As Process = Process.Start(New ProcessStartInfo("timeout", "60 xdotool " & args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Dim o As String = p.StandardOutput.ReadToEnd()
-        p.WaitForExit()
+        Dim p As Process, o As String
+        ' A window that closes while a search walks the window tree ends xdotool with an X error
+        ' (exit code 1; a timeout gives 124): that search is run again.
+        Do
+            p = Process.Start(New ProcessStartInfo("timeout", "60 xdotool " & args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            o = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+        Loop While p.ExitCode = 1 AndAlso args.StartsWith("search --sync")
         Return o.Trim()
     End Function
 
