@@ -60,12 +60,20 @@ Public Class EmailTests
     End Sub
 
     <Fact>
-    Public Sub AnEmptyFromAddressIsReportedAndNothingIsSent()
+    Public Sub AnEmptyFromAddressOrAFailedSendIsReportedAndNothingIsSent()
         Dim sendTo As String = "f" & Guid.NewGuid().ToString("N") & "@ramp.example"
         OnUI(Sub()
                  Try
                      Dim f As frmEmailSetup = SendTestMessage("", sendTo)
                      Assert.True(PumpUntil(Function() DialogsSeen.Contains("No 'from' email address assigned"), 10), String.Join("|", DialogsSeen))
+                     Assert.Empty(MailTo(sendTo))
+                     ' A server name that does not resolve: the send fails and the test send says so.
+                     DialogsSeen.Clear()
+                     f.txtSendFrom.Text = "alerts@ramp.example"
+                     f.txtMailServerName.Text = "smtp.nosuch.invalid"
+                     f.cmdSendTestMessage.PerformClick()
+                     Assert.True(PumpUntil(Function() DialogsSeen.Contains("Test Message Failed"), 30), String.Join("|", DialogsSeen))
+                     Assert.DoesNotContain("Test Message Sent", DialogsSeen)
                      Assert.Empty(MailTo(sendTo))
                      f.Close()
                  Finally

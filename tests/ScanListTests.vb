@@ -51,6 +51,30 @@ Public Class ScanListTests
              End Sub)
     End Sub
 
+    ' A blank number box is saved as 0, and the settings saved after it are kept.
+    <Theory>
+    <InlineData("BobCharts", "frmBobCharts", "txtStartDay", "txt_max_dist_from_Support")>
+    <InlineData("Candles", "frmCandles", "txtNRxBars", "txtBarsBack")>
+    <InlineData("Fibonacci", "frmFibonacci", "txtLevel1", "txtLevel2")>
+    Public Sub ABlankNumberBoxKeepsTheSettingsSavedAfterIt(ByVal key As String, ByVal formName As String, ByVal blank As String, ByVal box As String)
+        OnUI(Sub()
+                 gAPF = NewAppFolder()
+                 gScannerName = key
+                 LoadScannerForm()
+                 Dim f As Form = CallByName(Forms, formName, CallType.Get)
+                 f.Controls.Find(blank, True)(0).Text = ""
+                 f.Controls.Find(box, True)(0).Text = "3"
+                 CType(f.Controls.Find("cmdSaveSettings", True)(0), Button).PerformClick()
+                 CloseAllScanners()
+                 Application.DoEvents()
+                 gScannerName = key
+                 LoadScannerForm()
+                 f = CallByName(Forms, formName, CallType.Get)
+                 Assert.Equal("3", f.Controls.Find(box, True)(0).Text)
+                 CloseAllScanners()
+             End Sub)
+    End Sub
+
     ' Fills the next file dialog the program opens with fileName and presses its Open or Save button.
     Private Sub AnswerFileDialog(ByVal fileName As String)
         Dim t As New Timer With {.Interval = 200, .Enabled = True}

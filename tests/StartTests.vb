@@ -69,6 +69,28 @@ Public Class StartTests
         Return o.Trim()
     End Function
 
+    ' The click sound cannot be downloaded: the start still reads the symbol list and reaches the
+    ' trial message.
+    <Fact>
+    Public Sub AFailedClickSoundDownloadDoesNotStopTheStart()
+        Dim appData As String = Path.Combine(Path.GetTempPath(), "r9wav-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(appData)
+        Dim wav As String = RepoPath("stubs/WebStandIn/data/www.vendor-downloads.example/install-R9/download-files/Click.wav")
+        File.Move(wav, wav & ".off")
+        Dim p As Process = StartProgram(appData)
+        Try
+            Dim splash As String = Xdo("search --sync --onlyvisible --name ""^Ramp9-Lite Release 9015 Server Login$""")
+            Threading.Thread.Sleep(4000)
+            Xdo("windowraise " & splash)
+            Xdo("mousemove --window " & splash & " 275 64 click 1")
+            Assert.NotEqual("", Xdo("search --sync --onlyvisible --name ""^Ramp9Lite$"""))
+            Assert.True(File.Exists(Path.Combine(appData, "Ramp9Lite/Symbol-Lists/SP-500.txt")))
+        Finally
+            If Not p.HasExited Then p.Kill()
+            File.Move(wav & ".off", wav)
+        End Try
+    End Sub
+
     ' Replaces a file the web stand-in serves while work() runs.
     <Fact>
     Public Sub KillCodeOnTheProductPageEndsTheProgram()
