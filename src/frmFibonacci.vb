@@ -757,7 +757,7 @@ LoopToStart:
 
                                 myTestDate = DateAdd("d", -myLoop, myPivotDate)
 
-                                myMsgFile = myTestDate.ToString("ddd", Globalization.CultureInfo.InvariantCulture)
+                                myMsgFile = myTestDate.ToString("ddd", CultureInfo.InvariantCulture)
 
                                 ' This match relies on ToString("ddd") giving the invariant
                                 ' culture's English abbreviated day names. If no Sunday

@@ -275,10 +275,10 @@ Public Module main
             PrintLine(1, lMsg)
 
             ' Two decimal places are kept, so 1.234 is stored as "1.23" and reloads as 1.23.
-            lMsg = "gBobChartPercFromSupport," & gBobChartPercFromSupport.ToString("0.00", System.Globalization.CultureInfo.InvariantCulture)
+            lMsg = "gBobChartPercFromSupport," & gBobChartPercFromSupport.ToString("0.00", CultureInfo.InvariantCulture)
             PrintLine(1, lMsg)
 
-            lMsg = "gBobChartPercFromResistance," & gBobChartPercFromResistance.ToString("0.00", System.Globalization.CultureInfo.InvariantCulture)
+            lMsg = "gBobChartPercFromResistance," & gBobChartPercFromResistance.ToString("0.00", CultureInfo.InvariantCulture)
             PrintLine(1, lMsg)
 
             lMsg = "gChartColor," & gChartColor
