@@ -1,4 +1,0 @@
-Partial Class frmIndexScanner
-    Inherits System.Windows.Forms.Form
-
-End Class
