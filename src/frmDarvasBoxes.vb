@@ -263,8 +263,8 @@ Public Class frmDarvasBoxes
         Dim YMinForCharts As Single = 0
         Dim YPrefix As Single = 0
         Dim NumberFoundCount As Integer = 0
-        Dim HoldDates(2501) As Single
-        Dim HoldCloses(2501) As Single
+        Dim HoldHighs(2501) As Single
+        Dim HoldLows(2501) As Single
         Dim HoldBoxTopLine As Single
         Dim HoldBoxBottomLine As Single
         Dim AverageVolume As Double
@@ -508,7 +508,7 @@ QuickLoadRestartPoint:
 
                 ' Limit number of bars to 2500.
                 cSection = " Limit number of bars to 2500. "
-                ' HoldDates and HoldCloses hold 2501 entries. Capping at 2500 keeps the save loop
+                ' HoldHighs and HoldLows hold 2501 entries. Capping at 2500 keeps the save loop
                 ' in closing-price mode inside their bounds.
                 If gBarsRequested > 2500 Then gBarsRequested = 2500
 
@@ -526,19 +526,19 @@ QuickLoadRestartPoint:
                 ' Bars to look at are contained in gBarsRequested.  Data in the arrays is sorted with the most recent data at bar 1.  
 
                 ' In this section of the custom script the price data arrays H() and L() are switched to closing price data and
-                ' original saved data is put into the HoldDates() and HoldCloses() arrays for later use when the script ends.
+                ' original saved data is put into the HoldHighs() and HoldLows() arrays for later use when the script ends.
                 ' At the end of the script we set the H() and L() arrays back to the saved values.
 
                 cSection = "Set H() and L() to value of C() for closing price charts."
                 ' In closing-price mode, H() and L() are overwritten with C() so every high, low
-                ' and box line uses closes. HoldDates keeps the highs and HoldCloses keeps the
+                ' and box line uses closes. HoldHighs keeps the highs and HoldLows keeps the
                 ' lows, and both are copied back at SkipBearishBoxes.
                 If radClose.Checked = True Then
 
                     For ZZ = 1 To gBarsRequested
 
-                        HoldDates(ZZ) = H(ZZ)
-                        HoldCloses(ZZ) = l(ZZ)
+                        HoldHighs(ZZ) = H(ZZ)
+                        HoldLows(ZZ) = l(ZZ)
 
                         H(ZZ) = C(ZZ)
                         l(ZZ) = C(ZZ)
@@ -1394,8 +1394,8 @@ SkipBearishBoxes:
                     iVolumesBars = gBarsRequested
                     For ZZ = 1 To iVolumesBars
 
-                        H(ZZ) = HoldDates(ZZ)
-                        l(ZZ) = HoldCloses(ZZ)
+                        H(ZZ) = HoldHighs(ZZ)
+                        l(ZZ) = HoldLows(ZZ)
                     Next ZZ
 
                 End If
