@@ -50,7 +50,7 @@ Partial Public Class RampForm1
             '  Select source data folder based on the data setDataSource being used.
             ' *************************************
             msect = " Text Data. "
-            rs(msect)
+            WriteTraceLine(msect)
             If InStr(1, cmbSelectDataSource.Text, "Text", vbTextCompare) > 0 Then
                 gRealTimeData = False
                 gDataFolder = "none"

@@ -217,7 +217,7 @@ Partial Public Class RampForm1
 
             gSection = " Setup Text data. "
 
-            rs(gSection)
+            WriteTraceLine(gSection)
 
             ' Switching to "Files" turns off real-time data and shows the days-per-bar choice.
             gDataSource = "Files"
@@ -226,7 +226,7 @@ Partial Public Class RampForm1
             lblDaysPerBar.Visible = True
 
             gSection = " Get panSelectSymbols1 frame visible and hide the rest "
-            rs(gSection)
+            WriteTraceLine(gSection)
 
             panRTTimeFrames.Visible = False
             panRTTimeFrames.Left = 8
@@ -245,7 +245,7 @@ Partial Public Class RampForm1
             If pos > 0 Then lblSymbolListName.Text = ""
 
             gSection = " Create the symbol list. "
-            rs(gSection)
+            WriteTraceLine(gSection)
 
             lstSymbols.Items.Clear()
 
@@ -281,7 +281,7 @@ Partial Public Class RampForm1
             lblSymbolCount.Text = "There are " & Trim(Str(lstSymbols.Items.Count)) & " symbols in this list."
 
             gSection = " frmTextData.Show() "
-            rs(gSection)
+            WriteTraceLine(gSection)
 
             ' frmTextData opens only once startup has finished.
             If gInStartup = False Then
@@ -293,7 +293,7 @@ Partial Public Class RampForm1
             If gD = 1 Then MsgBox(gE)
 
             ' The error is written to the trace file whether or not gD shows it.
-            rs(gE)
+            WriteTraceLine(gE)
 
         End Try
 
@@ -395,8 +395,8 @@ Partial Public Class RampForm1
     ''' <summary>
     ''' Appends one trace line to TextDataTest.txt in the gAPF folder.
     ''' </summary>
-    Private Sub rs(line1 As String)
-        Dim gMod As String = "rs"
+    Private Sub WriteTraceLine(line1 As String)
+        Dim gMod As String = "WriteTraceLine"
         Dim gSection = "dims"
 
         Try

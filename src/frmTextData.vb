@@ -45,13 +45,13 @@ Public Class frmTextData
                 "Section = " & section & vbCrLf &
                 "Error = " & ex.ToString
             If gD = 1 Then MsgBox(gE)
-            rs(gE)
+            WriteTraceLine(gE)
         End Try
 
         Try
 
             section = " Load the Files Listbox. "
-            rs(section)
+            WriteTraceLine(section)
             tempSymbol = ""
             Me.lstFileNames.Items.Clear()
             ' Dir returns bare file names without the path, and an empty string when no file is
@@ -75,7 +75,7 @@ Public Class frmTextData
 
             ' The First few records.
             section = " Display the first 10 lines of the first file. "
-            rs(section)
+            WriteTraceLine(section)
             Me.lstLineList.Items.Clear()
             If Not tempSymbol = "" Then
                 FoundGoodEntry = 0
@@ -97,7 +97,7 @@ Public Class frmTextData
             End If
 
             section = " Display the number of fields. "
-            rs(section)
+            WriteTraceLine(section)
             ' Count the number of fields from the last line read.
             ReturnCSVFields(temp)
             ' temp holds the last preview line. When no .csv or .txt file was found, it is the
@@ -111,7 +111,7 @@ Public Class frmTextData
                 "Section = " & section & vbCrLf &
                 "Error = " & ex.ToString
             If gD = 1 Then MsgBox(gE)
-            rs(gE)
+            WriteTraceLine(gE)
         End Try
 
 
@@ -137,14 +137,14 @@ Public Class frmTextData
         Try
 
             section = " Initializing in frmTextData_Load. "
-            rs(section)
+            WriteTraceLine(section)
 
             CloseAllScanners()
 
             lblDataFolder.Text = gTextDataFolder
 
             section = " Handle screen position. "
-            rs(section)
+            WriteTraceLine(section)
             ' Puts this form against the right edge of the main window, with the same top.
             Me.Left = RampForm1.Left + RampForm1.Width
             Me.Top = RampForm1.Top
@@ -159,7 +159,7 @@ Public Class frmTextData
         Try
 
             section = " Load the Files Listbox. "
-            rs(section)
+            WriteTraceLine(section)
             tempSymbol = ""
             Me.lstFileNames.Items.Clear()
             temp = Dir(gTextDataFolder & "\*.*")
@@ -178,7 +178,7 @@ Public Class frmTextData
 
             ' The First few records.
             section = " Display the first few lines of the first file. "
-            rs(section)
+            WriteTraceLine(section)
             Me.lstLineList.Items.Clear()
             If Not tempSymbol = "" Then
                 length = 0
@@ -198,7 +198,7 @@ Public Class frmTextData
             End If
 
             section = " Display the number of fields. "
-            rs(section)
+            WriteTraceLine(section)
             ' Count the number of fields from the last line read.
             ReturnCSVFields(temp)
             numfields = gtempstringArrayCount
@@ -210,12 +210,12 @@ Public Class frmTextData
                 "Section = " & section & vbCrLf &
                 "Error = " & ex.ToString
             If gD = 1 Then MsgBox(gE)
-            rs(gE)
+            WriteTraceLine(gE)
         End Try
 
         Try
             section = " Set all combo boxes to the default 'Skip'. "
-            rs(section)
+            WriteTraceLine(section)
             ' Index 6 is "Skip". The designer item order is Date=0, Open=1, High=2, Low=3,
             ' Close=4, Volume=5, Skip=6, and every index here and in cmdOpenFiles_Click depends on
             ' it.
@@ -229,7 +229,7 @@ Public Class frmTextData
             Combo8.SelectedIndex = 6
 
             section = " Set the Date combo box. "
-            rs(section)
+            WriteTraceLine(section)
             ' A saved position outside 1 to 8, such as -1, matches no line, so that column stays
             ' on Skip. If two roles share a position, the role set later wins, with Volume last.
             If gTextDPos = 1 Then Combo1.SelectedIndex = 0
@@ -242,7 +242,7 @@ Public Class frmTextData
             If gTextDPos = 8 Then Combo8.SelectedIndex = 0
 
             section = " Set the Open combo box. "
-            rs(section)
+            WriteTraceLine(section)
             If gTextOPos = 1 Then Combo1.SelectedIndex = 1
             If gTextOPos = 2 Then Combo2.SelectedIndex = 1
             If gTextOPos = 3 Then Combo3.SelectedIndex = 1
@@ -253,7 +253,7 @@ Public Class frmTextData
             If gTextOPos = 8 Then Combo8.SelectedIndex = 1
 
             section = " Set the High combo box. "
-            rs(section)
+            WriteTraceLine(section)
             If gTextHPos = 1 Then Combo1.SelectedIndex = 2
             If gTextHPos = 2 Then Combo2.SelectedIndex = 2
             If gTextHPos = 3 Then Combo3.SelectedIndex = 2
@@ -264,7 +264,7 @@ Public Class frmTextData
             If gTextHPos = 8 Then Combo8.SelectedIndex = 2
 
             section = " Set the Low combo box. "
-            rs(section)
+            WriteTraceLine(section)
             If gTextLPos = 1 Then Combo1.SelectedIndex = 3
             If gTextLPos = 2 Then Combo2.SelectedIndex = 3
             If gTextLPos = 3 Then Combo3.SelectedIndex = 3
@@ -275,7 +275,7 @@ Public Class frmTextData
             If gTextLPos = 8 Then Combo8.SelectedIndex = 3
 
             section = " Set the Close combo box. "
-            rs(section)
+            WriteTraceLine(section)
             If gTextCPos = 1 Then Combo1.SelectedIndex = 4
             If gTextCPos = 2 Then Combo2.SelectedIndex = 4
             If gTextCPos = 3 Then Combo3.SelectedIndex = 4
@@ -286,7 +286,7 @@ Public Class frmTextData
             If gTextCPos = 8 Then Combo8.SelectedIndex = 4
 
             section = " Set the Volume combo box. "
-            rs(section)
+            WriteTraceLine(section)
             If gTextVPos = 1 Then Combo1.SelectedIndex = 5
             If gTextVPos = 2 Then Combo2.SelectedIndex = 5
             If gTextVPos = 3 Then Combo3.SelectedIndex = 5
@@ -297,7 +297,7 @@ Public Class frmTextData
             If gTextVPos = 8 Then Combo8.SelectedIndex = 5
 
             section = " Set the rest of the combo boxes. "
-            rs(section)
+            WriteTraceLine(section)
             ' Str puts a leading space before a positive number, so Str(7) is " 7". Trim makes it
             ' "7" so it matches the list item.
             cmbNumFields.Text = Trim(Str(gTextFilesNumFields))
@@ -310,7 +310,7 @@ Public Class frmTextData
                 "Section = " & section & vbCrLf &
                 "Error = " & ex.ToString
             If gD = 1 Then MsgBox(gE)
-            rs(gE)
+            WriteTraceLine(gE)
         End Try
 
     End Sub
@@ -342,7 +342,7 @@ Public Class frmTextData
             gTextVPos = -1
 
             section = " Save the Combo1 field. "
-            rs(section)
+            WriteTraceLine(section)
             ' Each combo writes its own column number into the role it shows. If two combos pick
             ' the same role, the higher-numbered combo wins because it is applied later.
             If Combo1.SelectedIndex = 0 Then gTextDPos = 1
@@ -353,7 +353,7 @@ Public Class frmTextData
             If Combo1.SelectedIndex = 5 Then gTextVPos = 1
 
             section = " Save the Combo2 field. "
-            rs(section)
+            WriteTraceLine(section)
             If Combo2.SelectedIndex = 0 Then gTextDPos = 2
             If Combo2.SelectedIndex = 1 Then gTextOPos = 2
             If Combo2.SelectedIndex = 2 Then gTextHPos = 2
@@ -362,7 +362,7 @@ Public Class frmTextData
             If Combo2.SelectedIndex = 5 Then gTextVPos = 2
 
             section = " Save the Combo3 field. "
-            rs(section)
+            WriteTraceLine(section)
             If Combo3.SelectedIndex = 0 Then gTextDPos = 3
             If Combo3.SelectedIndex = 1 Then gTextOPos = 3
             If Combo3.SelectedIndex = 2 Then gTextHPos = 3
@@ -371,7 +371,7 @@ Public Class frmTextData
             If Combo3.SelectedIndex = 5 Then gTextVPos = 3
 
             section = " Save the Combo4 field. "
-            rs(section)
+            WriteTraceLine(section)
             If Combo4.SelectedIndex = 0 Then gTextDPos = 4
             If Combo4.SelectedIndex = 1 Then gTextOPos = 4
             If Combo4.SelectedIndex = 2 Then gTextHPos = 4
@@ -380,7 +380,7 @@ Public Class frmTextData
             If Combo4.SelectedIndex = 5 Then gTextVPos = 4
 
             section = " Save the Combo5 field. "
-            rs(section)
+            WriteTraceLine(section)
             If Combo5.SelectedIndex = 0 Then gTextDPos = 5
             If Combo5.SelectedIndex = 1 Then gTextOPos = 5
             If Combo5.SelectedIndex = 2 Then gTextHPos = 5
@@ -389,7 +389,7 @@ Public Class frmTextData
             If Combo5.SelectedIndex = 5 Then gTextVPos = 5
 
             section = " Save the Combo6 field. "
-            rs(section)
+            WriteTraceLine(section)
             If Combo6.SelectedIndex = 0 Then gTextDPos = 6
             If Combo6.SelectedIndex = 1 Then gTextOPos = 6
             If Combo6.SelectedIndex = 2 Then gTextHPos = 6
@@ -398,7 +398,7 @@ Public Class frmTextData
             If Combo6.SelectedIndex = 5 Then gTextVPos = 6
 
             section = " Save the Combo7 field. "
-            rs(section)
+            WriteTraceLine(section)
             If Combo7.SelectedIndex = 0 Then gTextDPos = 7
             If Combo7.SelectedIndex = 1 Then gTextOPos = 7
             If Combo7.SelectedIndex = 2 Then gTextHPos = 7
@@ -407,7 +407,7 @@ Public Class frmTextData
             If Combo7.SelectedIndex = 5 Then gTextVPos = 7
 
             section = " Save the Combo8 field. "
-            rs(section)
+            WriteTraceLine(section)
             If Combo8.SelectedIndex = 0 Then gTextDPos = 8
             If Combo8.SelectedIndex = 1 Then gTextOPos = 8
             If Combo8.SelectedIndex = 2 Then gTextHPos = 8
@@ -416,7 +416,7 @@ Public Class frmTextData
             If Combo8.SelectedIndex = 5 Then gTextVPos = 8
 
             section = " Save the rest of the combo boxes. "
-            rs(section)
+            WriteTraceLine(section)
             ' Val reads the leading digits and gives 0 for text that is not a number, so Val("8")
             ' is 8 and an empty box gives 0.
             gTextFilesNumFields = CInt(Val(Me.cmbNumFields.Text))
@@ -425,7 +425,7 @@ Public Class frmTextData
             gTextFilesAscending = Me.cmbAscend.Text
 
             section = " Check for missing fields. "
-            rs(section)
+            WriteTraceLine(section)
             ' Each missing role only shows a message. Saving and the symbol reload still go ahead.
             If gTextDPos = -1 Then MsgBox("You are missing a Date field.")
             If gTextOPos = -1 Then MsgBox("You are missing a Open field.")
@@ -438,7 +438,7 @@ Public Class frmTextData
             SaveGlobalSettings()
 
             section = " Create the symbol list. "
-            rs(section)
+            WriteTraceLine(section)
             RampForm1.lstSymbols.Items.Clear()
             ydx = Dir(gTextDataFolder & "\*.*")
             Do While Not ydx = ""
@@ -468,7 +468,7 @@ Public Class frmTextData
                 "Section = " & section & vbCrLf &
                 "Error = " & ex.ToString
             If gD = 1 Then MsgBox(gE)
-            rs(gE)
+            WriteTraceLine(gE)
         End Try
 
         ' Sits outside the Try, so the form closes even when an error was caught above.
@@ -485,9 +485,9 @@ Public Class frmTextData
     ''' is written out before the caller goes on. It uses file number 2, so it can run while file
     ''' number 1 is open for the preview.
     ''' </summary>
-    Private Sub rs(ByVal line1 As String)
+    Private Sub WriteTraceLine(ByVal line1 As String)
 
-        Dim Pname As String = "rs"
+        Dim Pname As String = "WriteTraceLine"
         Dim Section As String = "dims"
 
         Try
@@ -497,8 +497,8 @@ Public Class frmTextData
             PrintLine(2, line1)
             FileClose(2)
         Catch ex As Exception
-            ' This handler does not call rs, since logging a failure of rs through rs would enter
-            ' the same failing path again.
+            ' This handler does not call WriteTraceLine, since logging its own failure through it
+            ' would enter the same failing path again.
             gE = "Error in sub " & Pname & vbCrLf &
                 "Section = " & Section & vbCrLf &
                 "Error = " & ex.ToString
