@@ -185,7 +185,7 @@ Public Class frmCandles
     ''' engulfing, bearish engulfing, both retests, doji, then NRx.
     ''' </summary>
     Private Sub cmdStartScan_Click(sender As Object, e As EventArgs) Handles cmdStartScan.Click
-        Dim gUserAnere As String = ""
+        Dim gPatternAuthor As String = ""
         Dim gBC1 As Integer = 0
         Dim gIndicString As String, gSaveString As String
         Dim gFoundCtr As Integer = 0
@@ -221,7 +221,7 @@ Public Class frmCandles
         Dim gExistFileName As String
         Try
             gSection = " Initialize Variables. "
-            gUserAnere = "Alex Morgan"
+            gPatternAuthor = "Alex Morgan"
             RampForm1.ListBox1.Items.Clear()
             RampForm1.lstSymbolsFound.Items.Clear()
             gBarsBack = 1
@@ -295,7 +295,7 @@ Top:
                     Exit Sub
                 End If
                 gSection = "Initialize Variables"
-                gUserAnere = ""
+                gPatternAuthor = ""
                 gErrBarCount = 75
                 gSection = " List of Required Global Values for data call. "
                 gSection = "GetChartData"
@@ -349,7 +349,7 @@ Top:
                     If gBarsBack > gBarsRequested - 35 Then GoTo BottomB
                     If chkBullishEngulfing.Checked = True Then
                         gSection = " Bullish Engulfing Logic. "
-                        gUserAnere = "Alex Morgan"
+                        gPatternAuthor = "Alex Morgan"
                         ' Bar gBarsBack + 1 is the bar before the tested one. A bullish engulfing
                         ' bar opens at or below that bar's low and closes at or above its high.
                         ' For example, prior bar 10.00 to 11.00, tested bar opens 9.95 and closes
@@ -412,7 +412,7 @@ Top:
                     End If
                     If chkBearishEngulfing.Checked = True Then
                         gSection = " Bearish Engulfing Logic. "
-                        gUserAnere = "Alex Morgan"
+                        gPatternAuthor = "Alex Morgan"
                         ' A bearish engulfing bar opens at or above the prior high and closes at
                         ' or below the prior low.
                         If O(gBarsBack) >= H(gBarsBack + 1) And C(gBarsBack) <= l(gBarsBack + 1) And H(gBarsBack) <> l(gBarsBack) Then
@@ -458,7 +458,7 @@ Top:
                     End If
                     If chkBullishEngufingRetest.Checked = True Then
                         gSection = " Bullish Engulfing Retest Logic. "
-                        gUserAnere = "gallanix"
+                        gPatternAuthor = "gallanix"
                         Dim B1Start As Integer
                         Dim B1End As Integer
                         ' The earlier engulfing bar B1 is searched from two to 34 bars before the
@@ -589,7 +589,7 @@ NextBullRetest:
                     End If
                     If chkBearishEngulfingRetest.Checked = True Then
                         gSection = " Bearish Engulfing Retest Logic. "
-                        gUserAnere = "gallanix"
+                        gPatternAuthor = "gallanix"
                         Dim B1Start As Integer
                         Dim B1End As Integer
                         B1Start = gBarsBack + 2
@@ -713,7 +713,7 @@ NextBearRetest:
                     End If
                     If chkDoji.Checked = True Then
                         gSection = " Doji Logic  "
-                        gUserAnere = "gallanix"
+                        gPatternAuthor = "gallanix"
                         ' gPCDOC serves as the match flag for both the doji and NRx checks.
                         gPCDOC = False
                         ' Both wicks must be longer than five times the body. For example, open
@@ -779,7 +779,7 @@ NextBearRetest:
                         End If
                     End If
                     If chkNRx.Checked = True And gBarsBack + Val(txtNRxBars.Text) <= UBound(C) Then
-                        gUserAnere = "Sam Porter"
+                        gPatternAuthor = "Sam Porter"
                         gSection = " NRx without Breakout Logic. "
                         ' Fewer than two bars would leave nothing to compare, so the box is raised
                         ' to 2.
