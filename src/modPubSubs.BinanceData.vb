@@ -214,7 +214,7 @@ Partial Module modPubSubs
                         PrintLine(1, gWebSite)
                         ' The header is always seven lines: two blank lines, bar count, fetch time
                         ' and three fillers. The reader skips exactly seven lines.
-                        PrintLine(1, Trim(CStr(Val(u))))
+                        PrintLine(1, CStr(u))
                         PrintLine(1, Trim(gDataFileDateTime))
                         PrintLine(1, "not used")
                         PrintLine(1, "not used")
@@ -222,9 +222,8 @@ Partial Module modPubSubs
                         ' The API returns bars oldest first, so writing from u down to 1 puts the
                         ' newest bar first in the file.
                         For i = u To 1 Step -1
-                            ' The format string comes out as "0", which writes the date as a plain
-                            ' integer.
-                            xLine = CStr(Format(Dates(i), CStr(CDbl("0")))) + ","
+                            ' The date is written as a plain integer.
+                            xLine = Format(Dates(i), "0") + ","
                             xLine = xLine + BarTime(i) + ","
                             xLine = xLine + O(i).ToString("0.0000000000", CultureInfo.InvariantCulture) + ","
                             xLine = xLine + H(i).ToString("0.0000000000", CultureInfo.InvariantCulture) + ","
@@ -232,7 +231,7 @@ Partial Module modPubSubs
                             xLine = xLine + C(i).ToString("0.0000000000", CultureInfo.InvariantCulture) + ","
                             ' The trailing comma is required. The reader finds each field, volume
                             ' included, by the comma after it.
-                            xLine = xLine + CStr(Format(Vol(i), "0")) + ","
+                            xLine = xLine + Format(Vol(i), "0") + ","
                             PrintLine(1, xLine)
                         Next
                         FileClose(1)
@@ -411,19 +410,19 @@ Partial Module modPubSubs
                 gCompanyName = "" : gWebSite = ""
                 PrintLine(1, gCompanyName)
                 PrintLine(1, gWebSite)
-                PrintLine(1, Trim(CStr(Val(u))))
+                PrintLine(1, CStr(u))
                 PrintLine(1, Trim(gDataFileDateTime))
                 PrintLine(1, "not used")
                 PrintLine(1, "not used")
                 PrintLine(1, "not used")
                 For i = u To 1 Step -1
-                    xLine = CStr(Format(Dates(i), CStr(CDbl("0")))) + ","
+                    xLine = Format(Dates(i), "0") + ","
                     xLine = xLine + BarTime(i) + ","
                     xLine = xLine + O(i).ToString("0.0000000000", CultureInfo.InvariantCulture) + ","
                     xLine = xLine + H(i).ToString("0.0000000000", CultureInfo.InvariantCulture) + ","
                     xLine = xLine + L(i).ToString("0.0000000000", CultureInfo.InvariantCulture) + ","
                     xLine = xLine + C(i).ToString("0.0000000000", CultureInfo.InvariantCulture) + ","
-                    xLine = xLine + CStr(Format(Vol(i), "0")) + ","
+                    xLine = xLine + Format(Vol(i), "0") + ","
                     PrintLine(1, xLine)
                 Next
                 FileClose(1)
