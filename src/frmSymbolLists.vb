@@ -15,7 +15,7 @@ Public Class frmSymbolLists
         Dim A As String = ""
         Dim i As Integer = 0       ' temp variable
         Dim j As Integer = 0       ' temp variable
-        Dim x1 As String = CStr(True)      ' temp variable
+        Dim x1 As String = "True"      ' temp variable
         Dim ThisFile As String = ""       ' path and name of foudn file.
         Dim TempSymbol As String = ""  ' temp variable
         Dim tempSymbol1 As String = "" ' temp variable
@@ -515,7 +515,7 @@ GetOut:
     Private Sub cmdUpdateStandardSymLists_Click(sender As Object, e As EventArgs) Handles cmdUpdateStandardSymLists.Click
 
         Dim ThisServer As String = ""       ' the database server
-        Dim WriteMessage As String = CStr(True)    ' Message to display to the user
+        Dim WriteMessage As String = "True"    ' Message to display to the user
         Dim OutFile As Integer = 0        ' Output File
         Dim ThisFile As String = ""       ' path and name of foudn file.
         Dim URLRequestString As String = ""

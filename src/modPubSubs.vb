@@ -21,7 +21,7 @@ Partial Module modPubSubs
         Dim u As String = ""
         Dim i As Integer = 0
         Dim j As Integer = 0
-        Dim Datel As Long = CLng("00000000")
+        Dim Datel As Long = 0
         Try
             strT = " Remove the Slashes. "
             d = DateString
