@@ -1448,15 +1448,6 @@ nextsline:
             ' "vbGreen" is written as literal text, not as a color value.
             PrintLine(1, "subhead, vbGreen," & ChartsThatFailedScan & ", nul, nul, nul, nul,")
             FileClose(1)
-            VLineKey = " Reset the H() and L() to saved values for lines drawn on close. "
-            ' Runs only when this block is reached. The GoTo L50 exits above bypass it, so the
-            ' same reset is repeated after L50.
-            If gTrendlinesOnClose = 1 Then
-                For i = 1 To gBarsRequested
-                    H(i) = SavedHigh(i)
-                    l(i) = SavedLow(i)
-                Next
-            End If
         Catch ex As Exception
             gE = "Error in sub " + ProcName + vbCrLf + "Section = " + VLineKey + vbCrLf + "Error = " + ex.ToString
             If gD = 1 Then MsgBox(gE)
@@ -1468,12 +1459,19 @@ nextsline:
         FileClose(1)
 L50:
         FileClose(1)
-        If gTrendlinesOnClose = 1 Then
-            For i = 1 To gBarsRequested
-                H(i) = SavedHigh(i)
-                l(i) = SavedLow(i)
-            Next
-        End If
+        Try
+            VLineKey = " Reset the H() and L() to saved values for lines drawn on close. "
+            ' Every exit, the GoTo L50 ones included, comes through here.
+            If gTrendlinesOnClose = 1 Then
+                For i = 1 To gBarsRequested
+                    H(i) = SavedHigh(i)
+                    l(i) = SavedLow(i)
+                Next
+            End If
+        Catch ex As Exception
+            gE = "Error in sub " + ProcName + vbCrLf + "Section = " + VLineKey + vbCrLf + "Error = " + ex.ToString
+            If gD = 1 Then MsgBox(gE)
+        End Try
     End Sub
 
 End Module
