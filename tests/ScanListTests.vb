@@ -33,36 +33,17 @@ Public Class ScanListTests
     <InlineData("Index-Scanner", "frmIndexScanner", "txtOverValue")>
     <InlineData("Murrey-Math", "frmMurreyMath", "txtTouchPercent")>
     <InlineData("Significant-Price-Levels", "frmSignificantPriceLevels", "txtTouchPerc")>
-    Public Sub SaveSettingsThenStartupRestoresAChangedValue(ByVal key As String, ByVal formName As String, ByVal box As String)
+    <InlineData("BobCharts", "frmBobCharts", "txt_max_dist_from_Support", "txtStartDay")>
+    <InlineData("Candles", "frmCandles", "txtBarsBack", "txtNRxBars")>
+    <InlineData("Fibonacci", "frmFibonacci", "txtLevel2", "txtLevel1")>
+    Public Sub SaveSettingsThenStartupRestoresAChangedValue(ByVal key As String, ByVal formName As String, ByVal box As String, Optional ByVal blank As String = "")
         OnUI(Sub()
                  gAPF = NewAppFolder()
                  gScannerName = key
                  LoadScannerForm()
                  Dim f As Form = CallByName(Forms, formName, CallType.Get)
-                 f.Controls.Find(box, True)(0).Text = "3"
-                 CType(f.Controls.Find("cmdSaveSettings", True)(0), Button).PerformClick()
-                 CloseAllScanners()
-                 Application.DoEvents()
-                 gScannerName = key
-                 LoadScannerForm()
-                 f = CallByName(Forms, formName, CallType.Get)
-                 Assert.Equal("3", f.Controls.Find(box, True)(0).Text)
-                 CloseAllScanners()
-             End Sub)
-    End Sub
-
-    ' A blank number box is saved as 0, and the settings saved after it are kept.
-    <Theory>
-    <InlineData("BobCharts", "frmBobCharts", "txtStartDay", "txt_max_dist_from_Support")>
-    <InlineData("Candles", "frmCandles", "txtNRxBars", "txtBarsBack")>
-    <InlineData("Fibonacci", "frmFibonacci", "txtLevel1", "txtLevel2")>
-    Public Sub ABlankNumberBoxKeepsTheSettingsSavedAfterIt(ByVal key As String, ByVal formName As String, ByVal blank As String, ByVal box As String)
-        OnUI(Sub()
-                 gAPF = NewAppFolder()
-                 gScannerName = key
-                 LoadScannerForm()
-                 Dim f As Form = CallByName(Forms, formName, CallType.Get)
-                 f.Controls.Find(blank, True)(0).Text = ""
+                 ' A blank number box saved before box is written as 0 and does not lose box.
+                 If blank <> "" Then f.Controls.Find(blank, True)(0).Text = ""
                  f.Controls.Find(box, True)(0).Text = "3"
                  CType(f.Controls.Find("cmdSaveSettings", True)(0), Button).PerformClick()
                  CloseAllScanners()

@@ -69,6 +69,16 @@ Public Class StartTests
         Return o.Trim()
     End Function
 
+    ' Clicks Run Free Trial on the started program's splash; returns its trial message box, or ""
+    ' when none comes.
+    Private Function RunFreeTrial() As String
+        Dim splash As String = Xdo("search --sync --onlyvisible --name ""^Ramp9-Lite Release 9015 Server Login$""")
+        Threading.Thread.Sleep(4000)
+        Xdo("windowraise " & splash)   ' above the windows other tests left open
+        Xdo("mousemove --window " & splash & " 275 64 click 1")
+        Return Xdo("search --sync --onlyvisible --name ""^Ramp9Lite$""")
+    End Function
+
     ' The click sound cannot be downloaded: the start still reads the symbol list and reaches the
     ' trial message.
     <Fact>
@@ -79,11 +89,7 @@ Public Class StartTests
         File.Move(wav, wav & ".off")
         Dim p As Process = StartProgram(appData)
         Try
-            Dim splash As String = Xdo("search --sync --onlyvisible --name ""^Ramp9-Lite Release 9015 Server Login$""")
-            Threading.Thread.Sleep(4000)
-            Xdo("windowraise " & splash)
-            Xdo("mousemove --window " & splash & " 275 64 click 1")
-            Assert.NotEqual("", Xdo("search --sync --onlyvisible --name ""^Ramp9Lite$"""))
+            Assert.NotEqual("", RunFreeTrial())
             Assert.True(File.Exists(Path.Combine(appData, "Ramp9Lite/Symbol-Lists/SP-500.txt")))
         Finally
             If Not p.HasExited Then p.Kill()
@@ -115,11 +121,7 @@ Public Class StartTests
                            Dim p As Process = StartProgram(appData)
                            Try
                                ' Run Free Trial, then OK on the trial message.
-                               Dim splash As String = Xdo("search --sync --onlyvisible --name ""^Ramp9-Lite Release 9015 Server Login$""")
-                               Threading.Thread.Sleep(4000)
-                               Xdo("windowraise " & splash)   ' above the windows other tests left open
-                               Xdo("mousemove --window " & splash & " 275 64 click 1")
-                               Dim box As String = Xdo("search --sync --onlyvisible --name ""^Ramp9Lite$""")
+                               Dim box As String = RunFreeTrial()
                                Xdo("windowfocus " & box & " key Return")
                                Assert.NotEqual("", Xdo("search --sync --onlyvisible --name ""^Update Ramp9-Lite$"""))
                            Finally
