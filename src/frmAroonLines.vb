@@ -762,6 +762,8 @@ Skip:
             End Try
 
             Section = " Loop "
+            Application.DoEvents()
+            If gAbort = True Then Exit Sub
         Loop While RampForm1.chkLoop.Checked = True ' Main Toggle Loop End.
     End Sub
 

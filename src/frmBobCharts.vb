@@ -565,6 +565,8 @@ SkipToNextSymbol:
         Section = " Loop "
         ' With looping on, the whole scan repeats until gAbort is set during a pass or the box is
         ' cleared.
+        Application.DoEvents()
+        If gAbort = True Then Exit Sub
         If RampForm1.chkLoop.Checked = True Then GoTo SymbolLoop
 
     End Sub

@@ -1509,6 +1509,8 @@ Skip:       cSection = " End Symbol Loop. "
         cSection = " Loop "
         ' With RampForm1.chkLoop checked, the whole scan repeats from the symbol-file step without
         ' reinitialising.
+        Application.DoEvents()
+        If gAbort = True Then Exit Sub
         If RampForm1.chkLoop.Checked = True Then
 
             GoTo QuickLoadRestartPoint

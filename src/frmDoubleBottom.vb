@@ -2453,6 +2453,8 @@ L16:
         section = " RT Loop "
 
         ' Repeats the whole scan while the loop box is checked.
+        Application.DoEvents()
+        If gAbort = True Then Exit Sub
         If RampForm1.chkLoop.Checked Then GoTo L1
 
 

@@ -2333,6 +2333,8 @@ NextSymbol1:
         Section = " Loop "
         ' With Loop checked, the whole scan restarts from do1 with no pause. Only Stop Scan, which
         ' exits directly, ends it.
+        Application.DoEvents()
+        If gAbort = True Then Exit Sub
         If RampForm1.chkLoop.Checked = True Then GoTo do1
 
     End Sub

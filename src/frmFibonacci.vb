@@ -1445,6 +1445,8 @@ LastStatement:
 
         mySection = " Loop "
         ' Loop mode reruns the whole scan, starting again by clearing the output folder.
+        Application.DoEvents()
+        If gAbort = True Then Exit Sub
         If RampForm1.chkLoop.Checked = True Then
             GoTo LoopToStart
         End If

@@ -735,6 +735,8 @@ get_next_symbol:
         '************************************************************************************************
         sSection = " Loop "
         '************************************************************************************************
+        Application.DoEvents()
+        If gAbort = True Then Exit Sub
         If RampForm1.chkLoop.Checked = True Then GoTo start_over
 
 

@@ -2115,6 +2115,8 @@ continue1:
         Section = " Loop "
         ' Repeats the whole pass from label1, emptying tempdatap and lstSymbols again.
         ' NumberSymbolsFound is not reset, so the finished count adds up across passes.
+        Application.DoEvents()
+        If gAbort = True Then Exit Sub
         If RampForm1.chkLoop.Checked Then GoTo label1
     End Sub
 End Class

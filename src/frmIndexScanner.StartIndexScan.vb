@@ -1999,6 +1999,8 @@ BypassChartMaker:
         End Try
         DP = " Loop "
         ' The repeat goes on until chkLoop is cleared or a stop request reaches the check at 232.
+        Application.DoEvents()
+        If gAbort = True Then Exit Sub
         If RampForm1.chkLoop.Checked Then GoTo Loop_01
 
     End Sub

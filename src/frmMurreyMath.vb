@@ -1029,6 +1029,8 @@ NextSymbol:
         ' A restart goes back to StartSymbol, which again empties tempdatap and the output file.
         ' The rule arrays are not read again, and gAbort is not reset there, so Stop also ends the
         ' looping.
+        Application.DoEvents()
+        If gAbort = True Then Exit Sub
         If RampForm1.chkLoop.Checked = True Then GoTo StartSymbol
 
 

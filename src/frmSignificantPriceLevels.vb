@@ -865,6 +865,8 @@ L1:
 		' Loop Scan?
 		Sect = " Loop "
 		' With looping on, the whole scan restarts from the symbol check.
+		Application.DoEvents()
+		If gAbort = True Then Exit Sub
 		If RampForm1.chkLoop.Checked = True Then GoTo Hell
 
 	End Sub

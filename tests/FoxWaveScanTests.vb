@@ -50,4 +50,39 @@ Public Class FoxWaveScanTests
              End Sub)
     End Sub
 
+    <Fact>
+    Public Sub ALoopedScanOfNoSymbolsStillLetsTheLoopBoxBeUnticked()
+        OnUI(Sub()
+                 gAPF = NewAppFolder()
+                 File.WriteAllText(Path.Combine(gAPF, "RTSymbols.txt"), "")   ' real-time data, no time frame ticked
+                 LoadScannerWithSymbols("FoxWave", "FOX")
+                 Dim unticked As Boolean = False
+                 Dim t As New Timer With {.Interval = 300}
+                 AddHandler t.Tick, Sub()
+                                        t.Stop()
+                                        unticked = True
+                                        Forms.RampForm1.chkLoop.Checked = False
+                                    End Sub
+                 ' Should the scan never pump messages, this thread unticks the box after 20 s.
+                 Dim box As CheckBox = Forms.RampForm1.chkLoop
+                 Dim watchdog As New System.Threading.Thread(Sub()
+                                                                 System.Threading.Thread.Sleep(20000)
+                                                                 box.Checked = False
+                                                             End Sub)
+                 watchdog.IsBackground = True
+                 Try
+                     gRealTimeData = True
+                     Forms.RampForm1.chkLoop.Checked = True
+                     t.Start()
+                     watchdog.Start()
+                     Forms.frmFoxWave.cmdStartScan.PerformClick()
+                     Assert.True(unticked)
+                 Finally
+                     gRealTimeData = False
+                     Forms.RampForm1.chkLoop.Checked = False
+                     CloseAllScanners()
+                 End Try
+             End Sub)
+    End Sub
+
 End Class
