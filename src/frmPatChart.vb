@@ -422,6 +422,7 @@ Label222:
                 Index = lstSymbols.Items.Count - 1
                 lstSymbols.SelectedIndex = Index
                 lstSymbols.SetSelected(Index, True)
+                gfSymbolManuallySelected = True
                 TLPlot()
             End If
 
@@ -1131,11 +1132,12 @@ labelskipdatfile1:
             Chart1.Series.Add(ExtraLineSeries)
 
             Section = " Add the top chart standard indicators like MPT and MAs not from scanners. "
-            ' AddMPTLine writes a new TopChartLine file each time it runs. A list click sets
-            ' gfSymbolManuallySelected so a replot reuses the MPT file already written and does
-            ' not stack another copy. MPT is computed from the loaded prices, which are gSymbol's,
-            ' so a redraw of another symbol reuses its own file too. The call must come before
-            ' the top line loop below so its file is read in the same pass.
+            ' AddMPTLine writes a new TopChartLine file each time it runs. A list click, a color
+            ' change and Next on the last symbol set gfSymbolManuallySelected so a replot reuses
+            ' the MPT file already written and does not stack another copy. MPT is computed from
+            ' the loaded prices, which are gSymbol's, so a redraw of another symbol reuses its own
+            ' file too. The call must come before the top line loop below so its file is read in
+            ' the same pass.
             If gfSymbolManuallySelected = False And gSymbolToPlot = gSymbol Then
                 If gShowMPT = True Then AddMPTLine()
             End If
@@ -1582,6 +1584,7 @@ Label1234:
                 End If
             End If
 
+            gfSymbolManuallySelected = True
             TLPlot()
 
         Catch ex As Exception
@@ -1606,6 +1609,7 @@ Label1234:
             gCandleDownColor = -9868951
             lblXY.BackColor = System.Drawing.Color.FromArgb(gChartDesktopColor)
 
+            gfSymbolManuallySelected = True
             TLPlot()
 
         Catch ex As Exception

@@ -80,7 +80,7 @@ Public Class ChartTests
     End Sub
 
     <Fact>
-    Public Sub ARedrawOfAnotherSymbolKeepsItsOwnMptLine()
+    Public Sub AReplotKeepsEachSymbolsOneMptLine()
         OnUI(Sub()
                  Try
                      gAPF = NewAppFolder()
@@ -93,12 +93,16 @@ Public Class ChartTests
                      Forms.frmCandles.chkBullishEngulfing.Checked = True
                      Forms.frmCandles.cmdStartScan.PerformClick()
                      Assert.Equal({"ENG", "BIG"}, Forms.frmPatChart.lstSymbols.Items.Cast(Of String).ToArray())
-                     Dim mpt As Func(Of String()) = Function() Directory.GetFiles(Path.Combine(gAPF, "tempdatap"), "ENG-TopChartLine-*.txt").Where(Function(p) File.ReadLines(p).First() = "MPT").ToArray()
-                     Dim found() As String = mpt()
+                     Dim mpt As Func(Of String, String()) = Function(sym) Directory.GetFiles(Path.Combine(gAPF, "tempdatap"), sym & "-TopChartLine-*.txt").Where(Function(p) File.ReadLines(p).First() = "MPT").ToArray()
+                     Dim found() As String = mpt("ENG")
                      Assert.Single(found)
+                     ' A color reset replots BIG, the symbol on screen, with its one MPT line.
+                     Forms.frmPatChart.ResetDefaultColorsToolStripMenuItem.PerformClick()
+                     Assert.Single(mpt("BIG"))
+                     Assert.Single(Forms.frmPatChart.Chart1.Series.Cast(Of Series).Where(Function(x) x.Name = "MPT"))
                      Forms.frmPatChart.lstSymbols.SelectedIndex = 0
                      Forms.frmPatChart.ResetDefaultColorsToolStripMenuItem.PerformClick()
-                     Assert.Equal(found, mpt())
+                     Assert.Equal(found, mpt("ENG"))
                      CloseAllScanners()
                  Finally
                      gShowMPT = False
