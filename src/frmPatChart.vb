@@ -611,8 +611,8 @@ Label222:
 
         ' Each line file may hold at most 2510 values. AddMPTLine writes gfChartNumBars +
         ' gfMPTShift values, which stays within that bound because gfChartNumBars is capped at
-        ' 2500 and the shift at 10.
-        Dim AYPix(0 To 2500 + 10) As Single
+        ' 2500 and the shift at 10. The MPT read also looks one value past the last.
+        Dim AYPix(0 To 2500 + 10 + 1) As Single
         Dim RC1 As Integer
         Dim C As Integer
 

@@ -110,6 +110,32 @@ Public Class ChartTests
              End Sub)
     End Sub
 
+    <Fact>
+    Public Sub A2500BarChartDrawsItsMptLineShiftedTenBars()
+        OnUI(Sub()
+                 Try
+                     gAPF = NewAppFolder()
+                     File.WriteAllLines(Path.Combine(gAPF, "LONG.txt"), Enumerable.Range(1, 2500).Select(
+                         Function(i) Format(New Date(2024, 1, 1).AddDays(-i), "yyyyMMdd") & ",100,102,98," & (101 + i Mod 5) & ",1000"))
+                     UseTextFolder(gAPF)
+                     gShowMPT = True
+                     gMACD1 = 10
+                     gScannerName = "Candles"
+                     gSymbol = "LONG"
+                     gBarsRequested = 2500
+                     LoadHistDataArrays()
+                     gChartBars = gBarsRequested
+                     MakeChart()
+                     Assert.Equal(2510, Forms.frmPatChart.Chart1.Series.Cast(Of Series).First(Function(x) x.Name = "MPT").Points.Count)
+                     Forms.frmPatChart.Close()
+                 Finally
+                     gShowMPT = False
+                     gMACD1 = 5
+                     gChartBars = 125
+                 End Try
+             End Sub)
+    End Sub
+
     ' The pixel whose axis value is nearest to v.
     Private Function PixelAt(ByVal a As Axis, ByVal v As Double, ByVal size As Integer) As Integer
         Return Enumerable.Range(0, size).OrderBy(Function(p) Math.Abs(a.PixelPositionToValue(p) - v)).First()
