@@ -557,11 +557,12 @@ look_for_range_breaks:
                                 nRangeLowBar = nResult
                             Else
                                 ' The first bar outside the range ends the extension and produces
-                                ' the chart.
+                                ' the chart, as do 100 extra bars all inside it.
                                 GoTo build_cht_file
                             End If
 
                         Next
+                        GoTo build_cht_file
 
                     End If
 

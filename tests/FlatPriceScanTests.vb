@@ -49,4 +49,22 @@ Public Class FlatPriceScanTests
              End Sub)
     End Sub
 
+    <Fact>
+    Public Sub FlatPriceScanFindsARangeThatHoldsPastTheHundredExtraBars()
+        OnUI(Sub()
+                 gAPF = NewAppFolder()
+                 ' FLAT's closes of 100 to 101 on all 260 bars, bar 1 too.
+                 File.WriteAllLines(Path.Combine(gAPF, "FLAT.txt"), Enumerable.Range(1, 260).Select(
+                     Function(i) Format(New Date(2024, 6, 1).AddDays(-i), "yyyyMMdd") & "," & (99.75! + (i Mod 5) * 0.25!) & "," & (100.5! + (i Mod 5) * 0.25!) & "," & (99.5! + (i Mod 5) * 0.25!) & "," & (100 + (i Mod 5) * 0.25!) & ",5000"))
+                 UseTextFolder(gAPF)
+                 LoadScannerWithSymbols("FlatPriceConsolidation", "FLAT")
+                 Forms.frmFlatPriceConsolidation.cmdDefaultSettings.PerformClick()
+                 Forms.frmFlatPriceConsolidation.cmdStartScan.PerformClick()
+                 ' Bars 1 to 30 span 99.5 to 101.5, 2.0 %, and bars 31 to 130 all stay inside.
+                 Assert.Equal({"FLAT"}, Forms.frmPatChart.lstSymbols.Items.Cast(Of String).ToArray())
+                 Assert.Equal("subhead, vbGreen,In %2.0 range over 30 bars, nul, nul, nul, nul,", File.ReadLines(Path.Combine(gAPF, "tempdatap/FLAT.dat")).First())
+                 CloseAllScanners()
+             End Sub)
+    End Sub
+
 End Class
