@@ -2137,11 +2137,12 @@ L7:
 
                                     section = " Filters for Bearish Divergence. "
 
-                                    ' Keeps the top only when the close fell from the earlier high
-                                    ' by at least as much as MACD did. Example: closes of 110 then
-                                    ' 109 give CloseDelta = 1, and MACD of 2 then 1.5 gives
-                                    ' MACDDelta = 0.5, which passes.
-                                    If CloseDelta < MACDDelta Then GoTo L14
+                                    ' Bearish divergence, the mirror of the bullish test: MACD must
+                                    ' fall more from the earlier high to the right high than the
+                                    ' close does. Example: closes of 100 then 101 give CloseDelta =
+                                    ' -1, and MACD of 2 then 1.5 gives MACDDelta = 0.5, which
+                                    ' passes. An equal or smaller MACD fall rejects the pattern.
+                                    If MACDDelta <= CloseDelta Then GoTo L14
 
                                 End If
 

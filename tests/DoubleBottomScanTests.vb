@@ -5,7 +5,8 @@ Public Class DoubleBottomScanTests
     ' the W's left bottom L 100 (bar 18), middle peak H 119 (bar 12), right low L 98 (bar 7), then a
     ' small W: peak H 105 (bar 4), low L 99 (bar 2) and bar 1 (O 99.5 H 106 L 99 C 105.5) above 105.
     ' NOPE: an even sawtooth (equal tops and bottoms), neither a W nor an M.
-    Private Sub WriteSymbols(ByVal folder As String)
+    ' With top, WBOT is written upside down (250 less each price) as MTOP, an M.
+    Private Sub WriteSymbols(ByVal folder As String, Optional ByVal top As Boolean = False)
         Dim px() As Integer = {2, 4, 7, 12, 18, 24}
         Dim py() As Single = {99.5!, 104.5!, 98.5!, 118.5!, 100.5!, 142.5!}
         For Each sym As String In {"WBOT", "NOPE"}
@@ -22,9 +23,13 @@ Public Class DoubleBottomScanTests
                 End If
                 Dim s As String = m & "," & (m + 0.5!) & "," & (m - 0.5!) & "," & m
                 If sym = "WBOT" And i = 1 Then s = "99.5,106,99,105.5"
+                If top Then
+                    Dim v() As Single = s.Split(","c).Select(Function(x) 250 - CSng(Val(x))).ToArray()
+                    s = v(0) & "," & v(2) & "," & v(1) & "," & v(3)   ' upside down the low is the high
+                End If
                 r.Add(d & "," & s & "," & (5000 + i))
             Next
-            File.WriteAllLines(Path.Combine(folder, sym & ".txt"), r)
+            File.WriteAllLines(Path.Combine(folder, If(top And sym = "WBOT", "MTOP", sym) & ".txt"), r)
         Next
         UseTextFolder(folder)
     End Sub
@@ -55,6 +60,30 @@ Public Class DoubleBottomScanTests
                      Assert.Single(dat, red & w & ",0,")
                  Next
                  Assert.DoesNotContain(dat, Function(x) x.Contains(",4,105.0000000000"))
+                 CloseAllScanners()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DivergenceRequiredKeepsAnMWhoseRightTopClosesHigherOnALowerMacd()
+        OnUI(Sub()
+                 gAPF = NewAppFolder()
+                 WriteSymbols(gAPF, True)
+                 LoadScannerWithSymbols("DoubleBottom", "MTOP", "NOPE")
+                 Dim f As frmDoubleBottom = Forms.frmDoubleBottom
+                 f.cmdDefaultSettings.PerformClick()
+                 f.chkPotentialBottom.Checked = False
+                 f.chkConfirmeBottom.Checked = False
+                 f.chkTriggeredBottom.Checked = False
+                 f.chkRespectMA.Checked = True
+                 f.chkMACDDivRequired.Checked = True
+                 f.cmdStartScan.PerformClick()
+
+                 ' WBOT's W upside down: tops 150 (bar 18) and 152 (bar 7). The 5-34 MACD peaks at 29.6
+                 ' on bar 16, where closes reach 149.5; the right top closes at 151.5 with MACD 20.1.
+                 Assert.Equal({"MTOP"}, Forms.frmPatChart.lstSymbols.Items.Cast(Of String).ToArray())
+                 Assert.Contains("subhead, vbGreen,Potential Double Top - Close = 151.5000000000 - Target = 110.0000000000, nul, nul, nul, nul,",
+                                 File.ReadAllLines(Path.Combine(gAPF, "tempdatap/MTOP.dat")))
                  CloseAllScanners()
              End Sub)
     End Sub
