@@ -511,6 +511,8 @@ Public Class frmDoubleBottom
         Dim FileDirectory As String = ""
         Dim PaternFileWriteSignal As Boolean = False
         Dim DatKept As String = Nothing
+        Dim KeptMaxY As Single = 0
+        Dim KeptMinY As Single = 0
 
         Dim BottomChartYMax As Single = 0
         Dim BottomChartYMin As Single = 0
@@ -718,7 +720,9 @@ L1:
                         ' i is the bars-back offset passed on as gFractalz.
                         For i = 1 To Val(txtBarsBack.Text)
 
-                            section = " Keep the .dat as it is before this bars-back test. "
+                            section = " Keep the .dat and the price range as they are before this bars-back test. "
+                            KeptMaxY = ChartMaxY
+                            KeptMinY = ChartMinY
                             FilePath = gAPF & "\tempdatap\" & FileNameEncode(gSymbol) & ".dat"
                             DatKept = Nothing
                             If Dir(FilePath, FileAttribute.Normal) <> "" Then DatKept = My.Computer.FileSystem.ReadAllText(FilePath)
@@ -1610,6 +1614,8 @@ L1:
 ' Reached when the W test fails or no W class matches.
 L7:
                             RestoreDat(DatKept)
+                            ChartMaxY = KeptMaxY
+                            ChartMinY = KeptMinY
 
                             If chkPotentialTop.Checked = True Or chkConfirmedTop.Checked = True Or chkTriggeredTop.Checked = True Then
 
@@ -2348,6 +2354,8 @@ L7:
 ' Both the W and M tests have failed for this i, so the next bars-back value is tried.
 L14:
                             RestoreDat(DatKept)
+                            ChartMaxY = KeptMaxY
+                            ChartMinY = KeptMinY
                             Continue For
 
 L15:
