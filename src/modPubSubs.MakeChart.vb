@@ -170,8 +170,9 @@ Partial Module modPubSubs
             For lTemp = 1 To gBarsRequested
                 If C(lTemp) <= 0 Or L(lTemp) < 0 Then
                     ' A non-positive close or negative low keeps only the bars newer than it, less
-                    ' one more, e.g. a bad bar at 120 keeps 118.
+                    ' one more, e.g. a bad bar at 120 keeps 118. The newest bad bar decides.
                     gBarsRequested = lTemp - 2
+                    Exit For
                 End If
             Next
 
@@ -217,6 +218,7 @@ Partial Module modPubSubs
             If Not gRT_Alerts Then GoTo Line777
             If Left(gSymbol, 2) = "$$" Then fPerChance = 1.1 Else GoTo Line777
 
+            J = gBarsRequested
             For lTemp = J - 2 To 1 Step -1
                 ' Each bar is compared with the next older one. Above 1.1 times or below 1/1.1
                 ' (about 0.909) times counts as bad. Past bar 60 history is cut to lTemp - 1;

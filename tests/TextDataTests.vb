@@ -75,6 +75,21 @@ Public Class TextDataTests
     End Sub
 
     <Fact>
+    Public Sub AZeroCloseKeepsOnlyTheBarsNewerThanTheNewestOne()
+        OnUI(Sub()
+                 Dim r As New List(Of String)
+                 For i As Integer = 1 To 150
+                     r.Add(Format(New Date(2024, 1, 1).AddDays(-i), "yyyyMMdd") & ",100,102,98," & If(i = 50 Or i = 120, 0, 101 + i Mod 5) & ",1000")
+                 Next
+                 gTextFileFirstLine = 1
+                 gTextFilesAscending = "descending"
+                 LoadFile("ZERO", r, ".txt")
+                 ' Bars 50 and 120 close at 0: bars 1 to 48 stay.
+                 Assert.Equal(48, gBarsRequested)
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub OptionsBarsBackRollsTheNewestBarsOff()
         OnUI(Sub()
                  gAPF = NewAppFolder()
