@@ -45,9 +45,8 @@ Public Class frmOptions
             ' CInt rounds the Val result, e.g. "450.6" becomes 451.
             gImageHeight = CInt(Val(txtImageHeight.Text))
             gImageWidth = CInt(Val(txtImageWidth.Text))
-            ' Non-numeric or empty text throws here, so SaveGlobalSettings is skipped while the
-            ' globals set above already hold the new values.
-            gBarsBack = CInt(txtBarsBack.Text())
+            ' Val gives 0 for non-numeric or empty text, no bars back, as for the image sizes.
+            gBarsBack = CInt(Val(txtBarsBack.Text()))
             Call SaveGlobalSettings()
         Catch ex As Exception
             gE = "Error in sub " & cTHISPROC & vbNewLine & "Section = " & cSECTION1 & vbNewLine & "Error = " & ex.ToString

@@ -105,6 +105,14 @@ Public Class TextDataTests
                  Assert.Equal(35, gBarsRequested)
                  Assert.Equal(20240204L, Dates(1))
                  Assert.Equal(20240101L, Dates(35))
+                 ' A blank box is no bars back, and the other options are saved with it.
+                 Forms.frmOptions.Show()
+                 Forms.frmOptions.txtBarsBack.Text = ""
+                 Forms.frmOptions.txtImageWidth.Text = "900"
+                 Forms.frmOptions.cmdApply.PerformClick()
+                 Assert.Equal(0, gBarsBack)
+                 Assert.Contains("gImageWidth,900", File.ReadAllLines(Path.Combine(gAPF, "GlobalSettings.txt")))
+                 gImageWidth = 800
              End Sub)
     End Sub
 
