@@ -475,6 +475,20 @@ do1:
                     GoTo NextSymbol1
                 End If
 
+                Section = " Build the MACD array for the wave 2 tests. "
+                ' MACD is the gMACD1-bar simple average of the closes less the gMACD2-bar one, 5
+                ' and 34 by default. Only the two wave 2 tests read it.
+                If chkEndDownwardWave2.Checked = True Or chkEndUpwardWave2.Checked = True Then
+                    GetMovingAverageArray(gBarsRequested - gMACD2, gMACD1, "simple", "close")
+                    For mm = 1 To gBarsRequested - gMACD2
+                        macd(mm) = gMovingAverageArray(mm)
+                    Next
+                    GetMovingAverageArray(gBarsRequested - gMACD2, gMACD2, "simple", "close")
+                    For mm = 1 To gBarsRequested - gMACD2
+                        macd(mm) = macd(mm) - gMovingAverageArray(mm)
+                    Next
+                End If
+
                 Section = " Swing Size Loop "
                 ' Larger swing sizes are tried first, and a match ends the symbol, so the broadest
                 ' matching pattern wins. With bars back at its default of 20, up to 600 fractal

@@ -12,14 +12,14 @@ Public Class ElliottScanTests
         Return {p - 0.25!, p + 0.5!, p - 0.5!, p + 0.25!}
     End Function
 
-    ' 320 daily bars, newest first, of sym (bars from f) and of NOPE (the zigzag alone); scans
+    ' 320 daily bars, newest first, of sym (bars from f) and of NOPE (the zigzag, or nope's bars); scans
     ' both with the Default Settings and setUp's; returns sym's .dat text.
-    Private Function Scan(ByVal sym As String, ByVal f As Func(Of Integer, Single()), Optional ByVal setUp As Action = Nothing) As String
+    Private Function Scan(ByVal sym As String, ByVal f As Func(Of Integer, Single()), Optional ByVal setUp As Action = Nothing, Optional ByVal nope As Func(Of Integer, Single()) = Nothing) As String
         gAPF = NewAppFolder()
         For Each s As String In {sym, "NOPE"}
             Dim r As New List(Of String)
             For i As Integer = 1 To 320
-                Dim b() As Single = If(s = sym, f(i), Bar(Zig(i)))
+                Dim b() As Single = If(s = sym, f(i), If(nope Is Nothing, Bar(Zig(i)), nope(i)))
                 r.Add(Format(New Date(2024, 6, 1).AddDays(-i), "yyyyMMdd") & "," & String.Join(",", b) & "," & (5000 + i))
             Next
             File.WriteAllLines(Path.Combine(gAPF, s & ".txt"), r)
@@ -43,10 +43,13 @@ Public Class ElliottScanTests
     ' 5: 135 (bar 1). Legs 1 and 3 are 20 (100%), leg 2 is 50% of leg 1, leg 4 40% of leg
     ' 3, leg 5 13 (65% of leg 1, not over leg 3), 135 >= 130; older lows stay over 100.
     Private Function WaveBar(ByVal i As Integer) As Single()
-        Dim kb() As Integer = {1, 7, 12, 22, 27, 37}
-        Dim kp() As Single = {134.5!, 122.5!, 129.5!, 110.5!, 119.5!, 100.5!}
+        Return Joined(i, {1, 7, 12, 22, 27, 37}, {134.5!, 122.5!, 129.5!, 110.5!, 119.5!, 100.5!})
+    End Function
+
+    ' The bar of the zigzag or, from bar kb(0) to the last kb, of the lines through mid prices kp.
+    Private Function Joined(ByVal i As Integer, ByVal kb() As Integer, ByVal kp() As Single) As Single()
         Dim p As Single = Zig(i)
-        For j As Integer = 0 To 4
+        For j As Integer = 0 To kb.Length - 2
             If i >= kb(j) And i <= kb(j + 1) Then p = kp(j) + (kp(j + 1) - kp(j)) * (i - kb(j)) / (kb(j + 1) - kb(j))
         Next
         Return Bar(p)
@@ -89,6 +92,27 @@ Public Class ElliottScanTests
                  For Each s As String In {Ln(22, 94, 1, 94, True), Ln(1, 105, 22, 94), Ln(22, 94, 22, 106), Ln(22, 106, 31, 92), Ln(31, 92, 31, 108), Ln(31, 108, 40, 80)}
                      Assert.Contains(s, dat)
                  Next
+                 CloseAllScanners()
+             End Sub)
+    End Sub
+
+    ' Lows/highs, newest first: wave 2 end 112 (bar 1), wave 1 118, C 110, B 125, A 115, wave 5
+    ' 135 (bar 27), wave 4 120 (NOPE 112), wave 3 130, wave 2 100. Wave 3 (30) is the longest
+    ' swing and wave 5 the highest top. WAVE2's wave 3 rises over 12 bars, from bar 52 to 40, and the 5-34 MACD
+    ' peaks there (15.1; 11.7 at wave 5). NOPE's rises slowly, from bar 150 to 70, and a quick
+    ' wave 5 from bar 38 has the higher MACD (10.2 to 5.3 at wave 3).
+    <Fact>
+    Public Sub ElliottScanFindsTheEndOfADownwardWave2OnlyWhereMacdPeaksAtWave3()
+        OnUI(Sub()
+                 Dim kp() As Single = {112.5!, 117.5!, 110.5!, 124.5!, 115.5!, 134.5!, 120.5!, 129.5!, 100.5!}
+                 Dim dat As String = Scan("WAVE2", Function(i) Joined(i, {1, 5, 10, 15, 20, 27, 32, 40, 52}, kp),
+                                          Sub()
+                                              Forms.frmElliottWave.chkEndDownwardWave5.Checked = False
+                                              Forms.frmElliottWave.chkEndUpwardWave5.Checked = False
+                                              Forms.frmElliottWave.chkEndDownwardWave2.Checked = True
+                                          End Sub,
+                                          Function(i) Joined(i, {1, 5, 10, 15, 20, 27, 38, 70, 150}, kp.Select(Function(v, n) If(n = 6, 112.5!, v)).ToArray()))
+                 Assert.Contains("subhead, vbGreen,End of Downward Elliott Wave 2", dat)
                  CloseAllScanners()
              End Sub)
     End Sub
