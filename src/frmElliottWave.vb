@@ -479,13 +479,8 @@ do1:
                 ' MACD is the gMACD1-bar simple average of the closes less the gMACD2-bar one, 5
                 ' and 34 by default. Only the two wave 2 tests read it.
                 If chkEndDownwardWave2.Checked = True Or chkEndUpwardWave2.Checked = True Then
-                    GetMovingAverageArray(gBarsRequested - gMACD2, gMACD1, "simple", "close")
                     For mm = 1 To gBarsRequested - gMACD2
-                        macd(mm) = gMovingAverageArray(mm)
-                    Next
-                    GetMovingAverageArray(gBarsRequested - gMACD2, gMACD2, "simple", "close")
-                    For mm = 1 To gBarsRequested - gMACD2
-                        macd(mm) = macd(mm) - gMovingAverageArray(mm)
+                        macd(mm) = GetSimpleMovingAvg(mm, gMACD1, "close") - GetSimpleMovingAvg(mm, gMACD2, "close")
                     Next
                 End If
 
