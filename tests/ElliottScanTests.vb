@@ -98,9 +98,9 @@ Public Class ElliottScanTests
 
     ' Lows/highs, newest first: wave 2 end 112 (bar 1), wave 1 118, C 110, B 125, A 115, wave 5
     ' 135 (bar 27), wave 4 120 (NOPE 112), wave 3 130, wave 2 100. Wave 3 (30) is the longest
-    ' swing and wave 5 the highest top. WAVE2's wave 3 rises over 12 bars, from bar 52 to 40, and the 5-34 MACD
-    ' peaks there (15.1; 11.7 at wave 5). NOPE's rises slowly, from bar 150 to 70, and a quick
-    ' wave 5 from bar 38 has the higher MACD (10.2 to 5.3 at wave 3).
+    ' swing and wave 5 the highest top. WAVE2's wave 3 rises over 12 bars, from bar 52 to 40,
+    ' and the 5-34 MACD peaks there (15.1; 11.7 at wave 5). NOPE's rises slowly, from bar 150
+    ' to 70, and a quick wave 5 from bar 38 has the higher MACD (10.2 to 5.3 at wave 3).
     <Fact>
     Public Sub ElliottScanFindsTheEndOfADownwardWave2OnlyWhereMacdPeaksAtWave3()
         OnUI(Sub()

@@ -56,15 +56,15 @@ Public Class FoxWaveScanTests
                  gAPF = NewAppFolder()
                  File.WriteAllText(Path.Combine(gAPF, "RTSymbols.txt"), "")   ' real-time data, no time frame ticked
                  LoadScannerWithSymbols("FoxWave", "FOX")
+                 Dim box As CheckBox = Forms.RampForm1.chkLoop
                  Dim unticked As Boolean = False
                  Dim t As New Timer With {.Interval = 300}
                  AddHandler t.Tick, Sub()
                                         t.Stop()
                                         unticked = True
-                                        Forms.RampForm1.chkLoop.Checked = False
+                                        box.Checked = False
                                     End Sub
                  ' Should the scan never pump messages, this thread unticks the box after 20 s.
-                 Dim box As CheckBox = Forms.RampForm1.chkLoop
                  Dim watchdog As New System.Threading.Thread(Sub()
                                                                  System.Threading.Thread.Sleep(20000)
                                                                  box.Checked = False
@@ -72,14 +72,14 @@ Public Class FoxWaveScanTests
                  watchdog.IsBackground = True
                  Try
                      gRealTimeData = True
-                     Forms.RampForm1.chkLoop.Checked = True
+                     box.Checked = True
                      t.Start()
                      watchdog.Start()
                      Forms.frmFoxWave.cmdStartScan.PerformClick()
                      Assert.True(unticked)
                  Finally
                      gRealTimeData = False
-                     Forms.RampForm1.chkLoop.Checked = False
+                     box.Checked = False
                      CloseAllScanners()
                  End Try
              End Sub)
